@@ -1,0 +1,8 @@
+#Region "Upgrade Support "
+Option Strict Off
+#End Region
+Partial Public Class frmMain
+	Inherits System.Windows.Forms.Form
+#Region "Windows Form Designer generated code"
+#End Region 
+End Class
