@@ -39,7 +39,7 @@ Friend Class frmFileExport
 
     End Sub
 	
-	Private Sub frmExportFile_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub frmExportFile_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Load
 		SetButtons() ' radio button and button code.
 	End Sub
 	

@@ -143,7 +143,7 @@ Partial Public Class frmMain
 
     End Sub
 
-    Private Sub mnuTransferDataToCounty_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuTransferDataToCounty.Click
+    Private Sub mnuTransferDataToCounty_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuTransferDataToCounty.Click, mnuTransferDataToCountyAuto.Click
         ' CountyExport reads gcExportType to tell a county export from a lottery credit export. It
         ' must be set before the call.
         gcExportType = "COUNTY"
@@ -204,7 +204,7 @@ Partial Public Class frmMain
                 Cursor = Cursors.WaitCursor
                 ' Only the last 12 characters are compared, ignoring case, so a full path ending
                 ' in \3rdparty.dat is accepted.
-                If UCase(Right(gcImportFile, 12)) <> "3RDPARTY.DAT" Then
+                If UCase(Microsoft.VisualBasic.Right(gcImportFile, 12)) <> "3RDPARTY.DAT" Then
                     Cursor = Cursors.Default
                     MsgBox("Error:Import Failed... 3RDPARTY.DAT is the only file that can be imported", , "Property Tax Collection")
                     Exit Sub
@@ -891,6 +891,276 @@ Partial Public Class frmMain
             MFLFCLCodesReport("DATERANGE", "", DateRange.FromDate, DateRange.ToDate, False, "")
         End If
 
+    End Sub
+
+    Private Sub mnuSpecialAssessmentAmountPaidPerCode_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSpecialAssessmentAmountPaidPerCode.Click
+        ' The special assessment items take the same modes and arguments as the MFL/FCL items
+        ' above.
+        SpecialCodesReport("ALL", "", "", "", False, "")
+    End Sub
+
+    Private Sub mnuSpecialAssessmentAmountPaidPerCodeByBatch_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSpecialAssessmentAmountPaidPerCodeByBatch.Click
+        Dim dlgChooseBatch As New frmChooseBatch
+
+        dlgChooseBatch.ShowDialog()
+
+        If dlgChooseBatch.DialogResult = Windows.Forms.DialogResult.OK Then
+            SpecialCodesReport("BATCH", gnSelectedBatchNumber, "", "", False, "")
+        End If
+
+    End Sub
+
+    Private Sub mnuSpecialAssessmentAmountPaidPerCodeByBatchRange_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSpecialAssessmentAmountPaidPerCodeByBatchRange.Click
+        Dim dlgBatchRange As New frmBatchRange
+
+        dlgBatchRange.ShowDialog()
+
+        If dlgBatchRange.DialogResult = Windows.Forms.DialogResult.OK Then
+            SpecialCodesReport("BATCHRANGE", "", BatchRange.FromBatch, BatchRange.ToBatch, False, "")
+        End If
+
+    End Sub
+
+    Private Sub mnuSpecialAssessmentAmountPaidPerCodeByDateRange_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSpecialAssessmentAmountPaidPerCodeByDateRange.Click
+        Dim dlgDateRange As New frmDateRange
+
+        dlgDateRange.ShowDialog()
+
+        If dlgDateRange.DialogResult = Windows.Forms.DialogResult.OK Then
+            SpecialCodesReport("DATERANGE", "", DateRange.FromDate, DateRange.ToDate, False, "")
+        End If
+
+    End Sub
+
+    Private Sub mnuSpecialAssessmentAmountPaidPerCodeDetailByBatchRange_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSpecialAssessmentAmountPaidPerCodeDetailByBatchRange.Click
+        Dim dlgBatchRange As New frmBatchRange
+
+        dlgBatchRange.ShowDialog()
+
+        If dlgBatchRange.DialogResult = Windows.Forms.DialogResult.OK Then
+            ' Detail True prints the detail report of every code.
+            SpecialCodesReport("BATCHRANGE", "", BatchRange.FromBatch, BatchRange.ToBatch, True, "")
+        End If
+
+    End Sub
+
+    Private Sub mnuSpecialAssessmentAmountPaidPerCodeDetailByDateRange_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSpecialAssessmentAmountPaidPerCodeDetailByDateRange.Click
+        Dim dlgDateRange As New frmDateRange
+
+        dlgDateRange.ShowDialog()
+
+        If dlgDateRange.DialogResult = Windows.Forms.DialogResult.OK Then
+            SpecialCodesReport("DATERANGE", "", DateRange.FromDate, DateRange.ToDate, True, "")
+        End If
+
+    End Sub
+
+    Private Sub mnuSpecialAssessmentAmountPaidPerCodeDetailByBatchRangeChoose_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSpecialAssessmentAmountPaidPerCodeDetailByBatchRangeChoose.Click
+        Dim dlgBatchRange As New frmBatchRange
+        Dim CodeChosen As String
+
+        dlgBatchRange.ShowDialog()
+
+        If dlgBatchRange.DialogResult = Windows.Forms.DialogResult.OK Then
+            ' The detail report is limited to the one code typed here. A blank answer or Cancel
+            ' runs nothing.
+            CodeChosen = Trim(InputBox("Enter the special assessment code", "Choose Code"))
+            If CodeChosen <> "" Then SpecialCodesReport("BATCHRANGE", "", BatchRange.FromBatch, BatchRange.ToBatch, True, CodeChosen)
+        End If
+
+    End Sub
+
+    Private Sub mnuSpecialAssessmentAmountPaidPerCodeDetailByDateRangeChooseCode_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSpecialAssessmentAmountPaidPerCodeDetailByDateRangeChooseCode.Click
+        Dim dlgDateRange As New frmDateRange
+        Dim CodeChosen As String
+
+        dlgDateRange.ShowDialog()
+
+        If dlgDateRange.DialogResult = Windows.Forms.DialogResult.OK Then
+            CodeChosen = Trim(InputBox("Enter the special assessment code", "Choose Code"))
+            If CodeChosen <> "" Then SpecialCodesReport("DATERANGE", "", DateRange.FromDate, DateRange.ToDate, True, CodeChosen)
+        End If
+
+    End Sub
+
+    Private Sub mnuSpecialAssessmentDelinquent_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSpecialAssessmentDelinquent.Click
+        PrintReport(New SpecialAssessmentDelinquent)
+    End Sub
+
+    Private Sub mnuSpecialAssessmentForIndividualParcel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuSpecialAssessmentForIndividualParcel.Click
+        ' The special assessment detail of the one parcel in the selected parcels list.
+        If lstSelectedItems.Items.Count = 1 Then
+            Dim rpt As New SpecialAssessmentDetail
+
+            rpt.RecordSelectionFormula = "{Parcels.ParcelNumber} = '" & Replace(lstSelectedItems.Items(0), "'", "''") & "'"
+            PrintReport(rpt)
+        Else
+            gnRetVal = MsgBox("There must be 1 parcel in the selected parcels list box", MsgBoxStyle.Information, "Property Tax Collection")
+        End If
+    End Sub
+
+    Private Sub mnuTotalTaxCollectedByBatch_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuTotalTaxCollectedByBatch.Click, mnuTotalTaxCollectedByBatch2.Click
+        ' The Reports item and the Batch Options item run the same report.
+        Dim dlgChooseBatch As New frmChooseBatch
+
+        dlgChooseBatch.ShowDialog()
+
+        If dlgChooseBatch.DialogResult = Windows.Forms.DialogResult.OK Then
+            TotalTaxCollectedReportByBatch(gnSelectedBatchNumber)
+        End If
+
+    End Sub
+
+    Private Sub mnuTotalTaxCollectedByBatchRange_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuTotalTaxCollectedByBatchRange.Click
+        Dim dlgBatchRange As New frmBatchRange
+
+        dlgBatchRange.ShowDialog()
+
+        If dlgBatchRange.DialogResult = Windows.Forms.DialogResult.OK Then
+            TotalTaxCollectedReportByBatchRange(BatchRange.FromBatch, BatchRange.ToBatch)
+        End If
+
+    End Sub
+
+    Private Sub mnuTotalTaxCollected50PercentReport_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuTotalTaxCollected50PercentReport.Click
+        ' The report asks for its date range itself.
+        TotalTaxCollected50PercentReport()
+    End Sub
+
+    Private Sub mnuYTDPostponedDelinquent_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuYTDPostponedDelinquent.Click
+        PrintReport(New YTDPostponedDelinquent)
+    End Sub
+
+    Private Sub mnyBatchEditByOperatorInitials_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnyBatchEditByOperatorInitials.Click
+        ' The batch edit report (Batch.rpt, as BatchReport prints it) of one batch, limited to the
+        ' payments posted by one operator.
+        Dim dlgChooseBatch As New frmChooseBatch
+        Dim Initials As String
+
+        dlgChooseBatch.ShowDialog()
+
+        If dlgChooseBatch.DialogResult = Windows.Forms.DialogResult.OK Then
+            Initials = Trim(InputBox("Enter the operator initials", "Batch Edit By Operator Initials", LocalSettings.OperatorInitials))
+            If Initials <> "" Then
+                Dim rpt As CrystalDecisions.CrystalReports.Engine.ReportDocument
+
+                rpt = CreateReport("Batch.rpt")
+                rpt.RecordSelectionFormula = "{Payments.BatchNumber} = " & gnSelectedBatchNumber & " AND {Payments.AmountPaid} <> 0 AND {Payments.OperatorInitials} = '" & Replace(Initials, "'", "''") & "'"
+                rpt.SetParameterValue("ShowParcelNumber", ServerSettings.BatchEditReportField = "Parcel Number")
+                PrintReport(rpt)
+            End If
+        End If
+
+    End Sub
+
+    Private Sub mnuImportDataFromWeb_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuImportDataFromWeb.Click
+        Dim dlgImportFile As New frmChooseImportFile
+
+        dlgImportFile.ShowDialog()
+
+        If dlgImportFile.DialogResult = System.Windows.Forms.DialogResult.OK Then
+            Cursor = Cursors.WaitCursor
+
+            ' ImportWeb posts the web payments into the current batch.
+            LoadServerSettings()
+            ImportWeb(New IO.FileInfo(gcImportFile))
+
+            Cursor = Cursors.Default
+
+            gnRetVal = MsgBox("Import Complete", MsgBoxStyle.Information, "Property Tax Collection")
+        End If
+
+    End Sub
+
+    Private Sub mnuMultipleAddressChanges_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuMultipleAddressChanges.Click
+        ' Opens each selected parcel in turn, view only, so that its address can be changed with
+        ' Save New Address Only. Abort on a parcel skips the parcels that remain.
+        Dim x As Integer
+
+        If lstSelectedItems.Items.Count = 0 Then
+            gnRetVal = MsgBox("There must be at least 1 parcel in the selected parcels list box", MsgBoxStyle.Information, "Property Tax Collection")
+            Exit Sub
+        End If
+
+        glViewParcelOnly = True
+        DataFromMultipleSelectedParcelScreen.MultipleParcel = False
+
+        For x = 0 To lstSelectedItems.Items.Count - 1
+            Dim fProcess As New frmProcess
+
+            gcParcelToProcess = CType(lstSelectedItems.Items(x), String)
+            gcParcelXofY = "Parcel " & (x + 1) & " of " & lstSelectedItems.Items.Count
+
+            fProcess.ShowDialog()
+            fProcess.Dispose()
+            If fProcess.DialogResult = Windows.Forms.DialogResult.Abort Then Exit For
+        Next
+
+        SearchForParcels()
+
+    End Sub
+
+    Private Sub mnuDeleteAllPaymentinBatch_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuDeleteAllPaymentinBatch.Click
+        Dim dlgChooseBatch As New frmChooseBatch
+        Dim cmd As New ADODB.Command
+        Dim xRS As ADODB.Recordset
+        Dim Parcels As New List(Of String)
+
+        dlgChooseBatch.ShowDialog()
+
+        If dlgChooseBatch.DialogResult = Windows.Forms.DialogResult.OK Then
+            gnRetVal = MsgBox("Are you sure you want to delete all payments in batch " & gnSelectedBatchNumber & "?", MsgBoxStyle.Question + MsgBoxStyle.YesNo, "Property Tax Collection")
+            If gnRetVal = MsgBoxResult.Yes Then
+                ' The batch's parcels are read before the delete so that each balance due can be
+                ' recalculated after it, as deleting one payment in frmEditBatch does.
+                cmd.ActiveConnection = cnn
+                cmd.CommandText = "Select Distinct ParcelNumber From Payments Where BatchNumber = ?;"
+                cmd.Parameters.Append(cmd.CreateParameter("BatchNumber", ADODB.DataTypeEnum.adInteger, ADODB.ParameterDirectionEnum.adParamInput, 0, gnSelectedBatchNumber))
+                xRS = cmd.Execute()
+                Do While Not xRS.EOF
+                    Parcels.Add(xRS.Fields("ParcelNumber").Value)
+                    xRS.MoveNext()
+                Loop
+                xRS.Close()
+
+                cmd.CommandText = "Delete From Payments Where BatchNumber = ?;"
+                cmd.Execute()
+
+                For Each ParcelNumber As String In Parcels
+                    RecalculateBalanceDue(ParcelNumber)
+                Next
+
+                If Trim(txtSearchData.Text) <> "" Then SearchForParcels()
+            End If
+        End If
+
+    End Sub
+
+    Private Sub mnuRevisionHistory_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuRevisionHistory.Click
+        Dim dlgHistory As New frmHistory
+
+        dlgHistory.ShowDialog()
+    End Sub
+
+    Private Sub btnSelectByParcel_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnSelectByParcel.Click
+        ' Searches by parcel number without opening the process screen; the search selects the
+        ' parcel it finds (see cmdSearch_Click), so with Save Parcels checked parcels add up.
+        optParcelNumberNoEdit.Checked = True
+        cmdSearch_Click(eventSender, eventArgs)
+    End Sub
+
+    Private Sub btnReprintReceipt_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnReprintReceipt.Click
+        If lstSelectedItems.Items.Count = 1 Then PrintReceipt(lstSelectedItems.Items(0), modReports.PrintAction.Print)
+
+        txtSearchData.Select()
+        txtSearchData.SelectAll()
+    End Sub
+
+    Private Sub btnPDFReceipt_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnPDFReceipt.Click
+        If lstSelectedItems.Items.Count = 1 Then PrintReceipt(lstSelectedItems.Items(0), modReports.PrintAction.PDF)
+
+        txtSearchData.Select()
+        txtSearchData.SelectAll()
     End Sub
 
     Private Sub mnuExportTotals_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles mnuExportTotals.Click

@@ -17,7 +17,7 @@ Partial Public Class frmMain
         txtSearchData.SelectAll()
     End Sub
 
-    Private Sub optParcelNumber_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub optParcelNumber_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optParcelNumber.CheckedChanged
         txtSearchData.Select()
         txtSearchData.SelectAll()
     End Sub
@@ -456,6 +456,21 @@ Partial Public Class frmMain
         txtSearchData.SelectAll()
     End Sub
 
+    Private Sub optPartialParcel_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optPartialParcel.CheckedChanged
+        txtSearchData.Select()
+        txtSearchData.SelectAll()
+    End Sub
+
+    Private Sub optReceiptDate_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optReceiptDate.CheckedChanged
+        txtSearchData.Select()
+        txtSearchData.SelectAll()
+    End Sub
+
+    Private Sub chkSaveParcels_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chkSaveParcels.CheckedChanged
+        txtSearchData.Select()
+        txtSearchData.SelectAll()
+    End Sub
+
     Private Sub btnClearSelectedList_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnClearSelectedList.Click
         UnAllSelectItemsInList()
         lstSelectedItems.Items.Clear()
@@ -464,7 +479,7 @@ Partial Public Class frmMain
         txtSearchData.SelectAll()
     End Sub
 
-    Private Sub lstParcels_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstParcels.Click
+    Private Sub lstParcels_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lstParcels.Click, lstParcels.DoubleClick
         GetSelectedItems()
     End Sub
 

@@ -2,6 +2,7 @@ Partial Class frmProcess
     Inherits System.Windows.Forms.Form
 
     Friend WithEvents optSixthInstallment As System.Windows.Forms.RadioButton
+    Friend WithEvents optOtherAmount As System.Windows.Forms.RadioButton
     Friend WithEvents lblPayFifthInstallment As System.Windows.Forms.Label
     Friend WithEvents lblPayFourthInstallment As System.Windows.Forms.Label
     Friend WithEvents optFifthInstallment As System.Windows.Forms.RadioButton

@@ -50,7 +50,7 @@ Partial Public Class frmProcess
     ''' The amount is reset to $0.00 for the clerk to type in, and the check number text is selected
     ''' so typing replaces it.
     ''' </summary>
-    Private Sub optOtherAmount_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub optOtherAmount_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optOtherAmount.CheckedChanged
 
         txtAmountPaid.Text = "$0.00"
 

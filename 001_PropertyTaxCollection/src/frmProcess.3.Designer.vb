@@ -33,6 +33,7 @@ Partial Class frmProcess
         Me.chkCredit = New System.Windows.Forms.CheckBox
         Me.lblPaySixthInstallment = New System.Windows.Forms.Label
         Me.optSixthInstallment = New System.Windows.Forms.RadioButton
+        Me.optOtherAmount = New System.Windows.Forms.RadioButton
         Me.lblPayFifthInstallment = New System.Windows.Forms.Label
         Me.lblPayFourthInstallment = New System.Windows.Forms.Label
         Me.optFifthInstallment = New System.Windows.Forms.RadioButton
@@ -388,6 +389,7 @@ Partial Class frmProcess
         Me.GroupBox6.Controls.Add(Me.chkCredit)
         Me.GroupBox6.Controls.Add(Me.lblPaySixthInstallment)
         Me.GroupBox6.Controls.Add(Me.optSixthInstallment)
+        Me.GroupBox6.Controls.Add(Me.optOtherAmount)
         Me.GroupBox6.Controls.Add(Me.lblPayFifthInstallment)
         Me.GroupBox6.Controls.Add(Me.lblPayFourthInstallment)
         Me.GroupBox6.Controls.Add(Me.optFifthInstallment)
@@ -461,6 +463,13 @@ Partial Class frmProcess
         Me.optSixthInstallment.Size = New System.Drawing.Size(80, 24)
         Me.optSixthInstallment.TabIndex = 43
         Me.optSixthInstallment.Text = "6th Inst"
+        '
+        'optOtherAmount
+        '
+        Me.optOtherAmount.Location = New System.Drawing.Point(192, 20)
+        Me.optOtherAmount.Name = "optOtherAmount"
+        Me.optOtherAmount.Size = New System.Drawing.Size(88, 24)
+        Me.optOtherAmount.Text = "Other"
         '
         'lblPayFifthInstallment
         '

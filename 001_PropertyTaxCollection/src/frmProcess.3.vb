@@ -332,6 +332,7 @@ Partial Public Class frmProcess
             Me.optFourthInstallment.Enabled = False
             Me.optFifthInstallment.Enabled = False
             Me.optSixthInstallment.Enabled = False
+            Me.optOtherAmount.Enabled = False
             Me.txtAmountPaid.Enabled = False
             Me.txtAmountPaid.Text = FormatCurrency(DataFromMultipleSelectedParcelScreen.AmountLeftToPost, 2)
 

@@ -80,6 +80,7 @@ Partial Public Class frmProcess
                                     ReceiptNumberStorage = IncrementReceiptNumberAndReturnReceiptNumber()
 
                                     ' --- CREATE REFUND PAYMENT ---
+                                    TransDate = PostDateFor(Date.Today, False)
                                     CreatePayment(gcParcelToProcess, "", "", 0, BatchToPostTo, ReceiptNumberStorage, Now.ToShortDateString, TransDate, "N/A", LocalSettings.OperatorInitials, CDbl(strValue), "CHECK", 0, "", False, "")
                                     TabControl1.SelectedTab = TabControl1.TabPages(0)
                                 End If
@@ -123,6 +124,18 @@ Partial Public Class frmProcess
         sql = sql & "#" & Date.Now.ToString("yyyy-MM-dd") & "#"
         sql = sql & ");"
         cnn.Execute(sql, , CommandTypeEnum.adCmdText + ExecuteOptionEnum.adExecuteNoRecords)
+    End Sub
+
+    ''' <summary>
+    ''' Stores the parcel's balance due, as recalculated on the screen after a lottery credit change.
+    ''' </summary>
+    Private Sub SetBalanceDue(ByVal ParcelNumber As String, ByVal BalanceDue As Double)
+        Dim cmd As New ADODB.Command
+        cmd.ActiveConnection = cnn
+        cmd.CommandText = "Update Parcels Set BalanceDue = ? Where ParcelNumber = ?;"
+        cmd.Parameters.Append(cmd.CreateParameter("BalanceDue", DataTypeEnum.adDouble, ParameterDirectionEnum.adParamInput, 0, BalanceDue))
+        cmd.Parameters.Append(cmd.CreateParameter("ParcelNumber", DataTypeEnum.adVarWChar, ParameterDirectionEnum.adParamInput, Math.Max(1, Len(ParcelNumber)), ParcelNumber))
+        cmd.Execute(, , ExecuteOptionEnum.adExecuteNoRecords)
     End Sub
 
     ''' <summary>
@@ -248,6 +261,66 @@ Partial Public Class frmProcess
         End If
 
     End Sub
+
+    ''' <summary>
+    ''' Posts the amount on the screen to the parcel and closes the form with OK; False leaves the
+    ''' form open. An amount above the balance due, or any amount when forced, is first split in
+    ''' frmOverpayment into refund, pet and other amounts. The tax row keeps the amount less the pet
+    ''' (its refund and other amount come off the taxes paid); a pet gets its own row under the same
+    ''' receipt. ReturnToParcel tells frmMain to open the parcel again.
+    ''' </summary>
+    Private Function Post(ByVal ReturnToParcel As Boolean, ByVal ForceOverpayment As Boolean) As Boolean
+        Dim dAmountPaid As Double
+
+        If glViewParcelOnly Or glPreviousYearMode Or Not AllFieldsAreValid() Then Return False
+        dAmountPaid = Math.Round(CDbl(txtAmountPaid.Text), 2)
+
+        OverPayment = New OverPaymentType With {.CheckOrCash = "", .PetType = "N/A", .OtherDescription = ""}
+        OverPayment.Overpayment = Math.Round(CDbl(lblBalanceDue.Text) - dAmountPaid, 2)
+        If ForceOverpayment Or OverPayment.Overpayment < 0 Then
+            Dim dlgOverpayment As New frmOverpayment
+            If dlgOverpayment.ShowDialog() <> DialogResult.OK Then Return False
+        End If
+
+        ' The receipt number is taken now; reading it reloads the settings, so the current batch is
+        ' the one open at this moment unless a batch was chosen in Edit a Batch.
+        ReceiptNumberStorage = IncrementReceiptNumberAndReturnReceiptNumber()
+        If Not glUseOtherBatch Then BatchToPostTo = ServerSettings.BatchNumber
+        TransDate = PostDateFor(dtReceiptDate.Value.Date, chkPostMarkDecember.Checked)
+
+        CreatePayment(gcParcelToProcess, Trim(txtPaidBy.Text), Trim(txtCheckNumber.Text), dAmountPaid - OverPayment.PetAmount, BatchToPostTo, ReceiptNumberStorage, dtReceiptDate.Value.Date, TransDate, "N/A", Trim(txtOperatorInitials.Text), OverPayment.RefundAmount, OverPayment.CheckOrCash, OverPayment.OtherAmount, OverPayment.OtherDescription, chkPostMarkDecember.Checked, Trim(txtReceiptNote.Text))
+        If OverPayment.AddPet Then CreatePayment(gcParcelToProcess, Trim(txtPaidBy.Text), Trim(txtCheckNumber.Text), OverPayment.PetAmount, BatchToPostTo, ReceiptNumberStorage, dtReceiptDate.Value.Date, TransDate, OverPayment.PetType, Trim(txtOperatorInitials.Text), 0, "", 0, "", chkPostMarkDecember.Checked, Trim(txtReceiptNote.Text))
+        RecalculateBalanceDue(gcParcelToProcess)
+
+        ' Kept for the next parcel, which FigureOutPaymentTypeAndOtherOptions fills from these.
+        gcReceiptDate = dtReceiptDate.Text
+        gcOperatorInitials = Trim(txtOperatorInitials.Text)
+        gcReceiptNote = Trim(txtReceiptNote.Text)
+        glPMW = chkPostMarkDecember.Checked
+        DataFromMultipleSelectedParcelScreen.CheckNumber = Trim(txtCheckNumber.Text)
+        DataFromMultipleSelectedParcelScreen.ReceiptDate = dtReceiptDate.Text
+
+        If chkPrintReceipt.Checked Then
+            For i As Integer = 1 To Math.Max(1, CInt(Val(ServerSettings.NumberOfReceiptsToPrint)))
+                PrintReceipt(gcParcelToProcess, modReports.PrintAction.Print)
+            Next
+        End If
+
+        glReturnToParcel = ReturnToParcel
+        Me.DialogResult = DialogResult.OK
+        Return True
+    End Function
+
+    ''' <summary>
+    ''' The date a payment counts on: Dec 31 of the year before when postmarked in December, Jan 31
+    ''' for a receipt from Feb 1 to the setup's "Post Feb. Payments in Jan. until" day, otherwise
+    ''' the receipt date.
+    ''' </summary>
+    Private Function PostDateFor(ByVal dReceiptDate As Date, ByVal bPostMarkDecember As Boolean) As Date
+        If bPostMarkDecember Then Return DateSerial(dReceiptDate.Year - 1, 12, 31)
+        If ServerSettings.UseJanPostDate And dReceiptDate.Month = 2 And dReceiptDate.Day <= ServerSettings.JanPostDate Then Return DateSerial(dReceiptDate.Year, 1, 31)
+        Return dReceiptDate.Date
+    End Function
 
     ''' <summary>
     ''' Checks the fields in order: paid by, numeric amount, amount above zero, then a receipt date

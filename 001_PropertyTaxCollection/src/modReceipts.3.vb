@@ -1,6 +1,6 @@
 Imports ADODB
 Imports System.Drawing.Printing
-Module modReceipts
+Partial Module modReceipts
 	''' <summary>
 	''' This must hold the parcel to print before the page is drawn. Both queries select by it.
 	''' </summary>

@@ -102,6 +102,16 @@ Partial Module modReports
 #End Region
 
 
+    ''' <summary>
+    ''' The receipt report reads the database file through its own connection, so Jet's cache of
+    ''' cnn is written to the file first and the payment just posted is on the receipt.
+    ''' </summary>
+    Public Sub RefreshCache()
+        Dim Engine As JRO.JetEngine = New JRO.JetEngineClass
+
+        Engine.RefreshCache(cnn)
+    End Sub
+
     Public Sub BatchReport(BatchNumber As Integer, PrintOrPreview As String)
         Dim rsReport As New ADODB.Recordset
         Dim rptBatch As ReportDocument

@@ -161,6 +161,80 @@ Module modSpecialCodesReport
 
     End Sub
 
+    ''' <summary>
+    ''' The MFL/FCL (woodland tax) counterpart of SpecialCodesReport, with the same modes and
+    ''' arguments: fills SpecialCodesReport with the part of each parcel's payments that went to each
+    ''' of its woodland codes, PWMTax1 first and then PWMTax2 (the order in which
+    ''' GetTaxPaidOnThisSpecial and SpecialMFLFCLCalcLoop count them), then prints
+    ''' MFLFCLCodesPaid.rpt, or MFLFCLCodesPaidDetail.rpt when Detail is True.
+    ''' </summary>
+    Public Sub MFLFCLCodesReport(ByVal Mode As String, ByVal BatchNumber As String, ByVal From As String, ByVal sTo As String, ByVal Detail As Boolean, Optional ByVal CodeChosen As String = "")
+        Dim ReceiptsRS As ADODB.Recordset
+        Dim ReportRS As New ADODB.Recordset
+        Dim Cmd As New ADODB.Command
+        Dim SQL As String
+        Dim Misc1 As String = ""
+        Dim TaxLeft As Double, PWMTax As Double
+        Dim Report As CrystalDecisions.CrystalReports.Engine.ReportDocument
+        Dim i As Integer
+
+        cnn.Execute("Delete From SpecialCodesReport;")
+
+        SQL = "Select Sum(AmountPaid-RefundAmount-OtherAmount) as TaxPaid, Par.ParcelNumber as ParcelNumber, LastName, FirstName, " & _
+              "PWMCode1, PWMDesc1, PWMTax1, PWMCode2, PWMDesc2, PWMTax2 From Parcels Par, Payments Pay Where Par.ParcelNumber = Pay.ParcelNumber "
+        Cmd.ActiveConnection = cnn
+        Select Case Mode
+            Case "BATCH"
+                SQL = SQL & "and BatchNumber = ? "
+                Cmd.Parameters.Append(Cmd.CreateParameter("BatchNumber", DataTypeEnum.adDouble, ParameterDirectionEnum.adParamInput, 0, CDbl(BatchNumber)))
+                Misc1 = "Batch: " & BatchNumber
+            Case "BATCHRANGE"
+                SQL = SQL & "and BatchNumber >= ? and BatchNumber <= ? "
+                Cmd.Parameters.Append(Cmd.CreateParameter("BatchFrom", DataTypeEnum.adDouble, ParameterDirectionEnum.adParamInput, 0, CDbl(From)))
+                Cmd.Parameters.Append(Cmd.CreateParameter("BatchTo", DataTypeEnum.adDouble, ParameterDirectionEnum.adParamInput, 0, CDbl(sTo)))
+                Misc1 = "Batch: " & From & " to " & sTo
+            Case "DATERANGE"
+                SQL = SQL & "and ReceiptDate >= ? and ReceiptDate <= ? "
+                Cmd.Parameters.Append(Cmd.CreateParameter("DateFrom", DataTypeEnum.adDate, ParameterDirectionEnum.adParamInput, 0, CDate(From)))
+                Cmd.Parameters.Append(Cmd.CreateParameter("DateTo", DataTypeEnum.adDate, ParameterDirectionEnum.adParamInput, 0, CDate(sTo)))
+                Misc1 = "From: " & From & " to " & sTo
+        End Select
+        Cmd.CommandText = SQL & "Group By Par.ParcelNumber, LastName, FirstName, PWMCode1, PWMDesc1, PWMTax1, PWMCode2, PWMDesc2, PWMTax2 Order By Par.ParcelNumber;"
+        ReceiptsRS = Cmd.Execute()
+
+        ReportRS.Open("Select * From SpecialCodesReport Where 1=2;", cnn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+        While Not ReceiptsRS.EOF
+            TaxLeft = Math.Round(CDbl(NoNull(ReceiptsRS.Fields("TaxPaid").Value, "N"c)), 2)
+            For i = 1 To 2
+                PWMTax = Math.Round(CDbl(NoNull(ReceiptsRS.Fields("PWMTax" & i).Value, "N"c)), 2)
+                If Trim(NoNull(ReceiptsRS.Fields("PWMCode" & i).Value)) <> "" Then
+                    ReportRS.AddNew()
+                    ReportRS.Fields("SpecialCode").Value = Trim(ReceiptsRS.Fields("PWMCode" & i).Value)
+                    ReportRS.Fields("SpecialDesc").Value = ReceiptsRS.Fields("PWMDesc" & i).Value
+                    ReportRS.Fields("Name").Value = Trim(ReceiptsRS.Fields("LastName").Value & ", " & ReceiptsRS.Fields("FirstName").Value)
+                    ReportRS.Fields("ParcelNumber").Value = ReceiptsRS.Fields("ParcelNumber").Value
+                    ' What is left of the payment pays this code, up to its tax and never below zero.
+                    ReportRS.Fields("TaxPaid").Value = Math.Max(0, Math.Min(TaxLeft, PWMTax))
+                    If Misc1 <> "" Then ReportRS.Fields("Misc1").Value = Misc1
+                    ReportRS.Update()
+                End If
+                TaxLeft = Math.Round(TaxLeft - PWMTax, 2)
+            Next
+            ReceiptsRS.MoveNext()
+        End While
+        ReportRS.Close()
+        ReceiptsRS.Close()
+
+        If Detail Then
+            Report = CreateReport("MFLFCLCodesPaidDetail.rpt")
+            If CodeChosen <> "" Then Report.RecordSelectionFormula = String.Format("{{SpecialCodesReport.SpecialCode}} = '{0}'", CodeChosen)
+        Else
+            Report = CreateReport("MFLFCLCodesPaid.rpt")
+        End If
+        PrintReport(Report)
+
+    End Sub
+
     Private Function GetTaxPaidOnThisSpecial(ByRef rs As ADODB.Recordset, ByVal SpecialField As Integer) As Double
         Dim TaxPaid As Double
         Dim SpecialTax As Double
