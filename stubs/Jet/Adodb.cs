@@ -49,7 +49,7 @@ namespace ADODB
         public CommandTypeEnum CommandType { get; set; } = CommandTypeEnum.adCmdText;
         public Parameters Parameters { get; } = new Parameters();
 
-        public Parameter CreateParameter(string Name, DataTypeEnum Type, ParameterDirectionEnum Direction, int Size, object Value)
+        public Parameter CreateParameter(string Name, DataTypeEnum Type, ParameterDirectionEnum Direction, int Size = 0, object Value = null)
             => new Parameter { Type = Type, Value = Value };
 
         public Recordset Execute([Optional] ref object RecordsAffected, [Optional] ref object Parameters, int Options = -1)

@@ -1,0 +1,36 @@
+Option Strict Off
+Option Explicit On
+
+Imports System.Drawing.Printing
+
+Partial Module modReceipts
+
+    ''' <summary>
+    ''' Letterhead paper: receipt A's layout moved down 1.25 inch (125 hundredths) to clear the
+    ''' printed letterhead.
+    ''' </summary>
+    Private Sub ReceiptE(ByVal sender As Object, ByVal ev As PrintPageEventArgs)
+        ev.Graphics.TranslateTransform(0, 125)
+        ReceiptA(sender, ev)
+    End Sub
+
+    ''' <summary>
+    ''' Receipt A twice on one page, the second copy on the lower half.
+    ''' </summary>
+    Private Sub ReceiptF(ByVal sender As Object, ByVal ev As PrintPageEventArgs)
+        ReceiptA(sender, ev)
+        ev.Graphics.TranslateTransform(0, ev.PageBounds.Height \ 2)
+        ReceiptA(sender, ev)
+    End Sub
+
+    ''' <summary>
+    ''' Receipt B three times on one page, each copy a third of the page below the one before.
+    ''' </summary>
+    Private Sub ReceiptG(ByVal sender As Object, ByVal ev As PrintPageEventArgs)
+        For intCopy As Integer = 1 To 3
+            ReceiptB(sender, ev)
+            ev.Graphics.TranslateTransform(0, ev.PageBounds.Height \ 3)
+        Next
+    End Sub
+
+End Module
