@@ -52,10 +52,10 @@ namespace DevExpress.XtraReports.UI
                     sb.AppendLine().AppendLine("Row " + (++n) + ":");
                     const BindingFlags declared = BindingFlags.Public | BindingFlags.Instance | BindingFlags.DeclaredOnly;
                     foreach (FieldInfo f in row.GetType().GetFields(declared))
-                        sb.AppendLine("  " + f.Name + ": " + Text(f.GetValue(row)));
+                        Value(sb, f.Name, f.GetValue(row));
                     foreach (PropertyInfo p in row.GetType().GetProperties(declared))
                         if (p.CanRead && p.GetIndexParameters().Length == 0)
-                            sb.AppendLine("  " + p.Name + ": " + Text(p.GetValue(row, null)));
+                            Value(sb, p.Name, p.GetValue(row, null));
                 }
                 sb.AppendLine().AppendLine("Rows: " + n);
             }
@@ -63,6 +63,13 @@ namespace DevExpress.XtraReports.UI
         }
 
         private static string Text(object value) => Convert.ToString(value, CultureInfo.CurrentCulture);
+
+        // Empty values are left out of a row.
+        private static void Value(StringBuilder sb, string name, object value)
+        {
+            string text = Text(value);
+            if (text.Length > 0) sb.AppendLine("  " + name + ": " + text);
+        }
     }
 }
 

@@ -1,0 +1,26 @@
+Imports System.Reflection
+
+Public Class StartTests
+
+    <Fact>
+    Public Sub MainWindowShowsTheMunicipalityAndSearchesByLastName()
+        OpenNewDatabase()
+        Execute("Update MunicipalityInfo Set Municipality = 'Town of Salem', County = 'Kenosha'")
+        Execute("Insert Into Parcels (ParcelNumber, PR, LastName, FirstName, BillNumber, Address1, Address2, PhysicalAddress, TaxAmount, BalanceDue) Values ('001-0001', 'R', 'SMITH', 'JOHN', '1001', '1 Main St', '', '1 Main St', 1000, 1000)")
+        Execute("Insert Into Parcels (ParcelNumber, PR, LastName, FirstName, BillNumber, Address1, Address2, PhysicalAddress, TaxAmount, BalanceDue) Values ('001-0002', 'P', 'JONES', 'ANN', '1002', '2 Main St', '', '2 Main St', 500, 500)")
+        PropertyTaxCollection.modMain.SetupAndOpenConnection()
+
+        Using form As New PropertyTaxCollection.frmMain
+            form.Show()
+            Assert.StartsWith("Property Tax Collection: Town of Salem, Kenosha  (", form.Text)
+
+            form.optLastName.Checked = True
+            form.txtSearchData.Text = "SMI"
+            form.cmdSearch.PerformClick()
+
+            Assert.Equal(1, form.lstParcels.Items.Count)
+            Assert.Equal("001-0001", form.lstParcels.Items(0).Text)
+        End Using
+    End Sub
+
+End Class
