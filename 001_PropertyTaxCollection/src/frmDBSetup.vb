@@ -9,8 +9,8 @@ Public Class frmDBSetup
     Private Sub btnOK_Click(sender As Object, e As System.EventArgs) Handles btnOK.Click
         ' The blank template is copied from the Data folder beside the application, so a database
         ' path there is refused. This check runs before the empty check, but an empty path never
-        ' matches it.
-        If txtDatabasePath.Text.StartsWith(Application.StartupPath.TrimEnd("\"c) & "\Data") Then
+        ' matches it. Path.Combine gives the folder with the system's own separator.
+        If txtDatabasePath.Text.StartsWith(Path.Combine(Application.StartupPath, "Data")) Then
             MessageBox.Show("This directory is for support purposes only.  Please use a different path.", "Unsupported Path")
         ElseIf String.IsNullOrEmpty(txtDatabasePath.Text) Then
             MessageBox.Show("There is no database selected.  Please select a data path.")

@@ -6,6 +6,16 @@ Imports System.Drawing.Printing
 Partial Module modReceipts
 
     ''' <summary>
+    ''' Attached before the receipt's own handler under Mono, whose printer page draws text in points
+    ''' whatever the PageUnit: the receipts' 1/100 inch layout is then drawn in points scaled by 0.72,
+    ''' so every position is as on Windows and the text comes out at 72% of its size.
+    ''' </summary>
+    Private Sub MonoPrinterUnits(ByVal sender As Object, ByVal ev As PrintPageEventArgs)
+        ev.Graphics.PageUnit = GraphicsUnit.Point
+        ev.Graphics.ScaleTransform(0.72F, 0.72F)
+    End Sub
+
+    ''' <summary>
     ''' Letterhead paper: receipt A's layout moved down 1.25 inch (125 hundredths) to clear the
     ''' printed letterhead.
     ''' </summary>

@@ -11,8 +11,7 @@ Partial Module modReceipts
         fgParcelNumber = ParcelNumber
         Try
             Dim pd As New PrintDocument
-            ' Mono's printer page counts a unit as a point, not 1/100 inch: scale to the receipts' layout.
-            If Type.GetType("Mono.Runtime") IsNot Nothing Then AddHandler pd.PrintPage, Sub(s As Object, e As PrintPageEventArgs) e.Graphics.ScaleTransform(0.72F, 0.72F)
+            If Type.GetType("Mono.Runtime") IsNot Nothing Then AddHandler pd.PrintPage, AddressOf MonoPrinterUnits
             Select Case ReceiptType
                 Case "A"
                     AddHandler pd.PrintPage, AddressOf ReceiptA
