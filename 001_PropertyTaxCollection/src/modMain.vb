@@ -85,6 +85,8 @@ Module modMain
 
     Public Sub SetupAndOpenConnectionPrevYear()
         CloseConnection()
+        ' Revision 3.2.34: an older previous-year file gets the columns the program reads.
+        modDatabase.CheckDbSchema(ConnectionString(LocalSettings.PreviousYearDatabasePath))
         cnn = New ADODB.Connection
         cnn.Open(ConnectionString(LocalSettings.PreviousYearDatabasePath))
     End Sub

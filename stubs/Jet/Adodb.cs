@@ -158,6 +158,16 @@ namespace ADODB
             edit = (object[])rows[pos].Clone();
             dirty = new bool[names.Length];
             adding = true;
+            // Jet gives a new row its AutoNumber at AddNew, so the key can be read before Update.
+            if (table == null) return;
+            var cmd = cn.Db.CreateCommand();
+            cmd.CommandText = "SELECT name FROM pragma_table_info(?) WHERE pk = 1 AND upper(type) = 'INTEGER'";
+            cmd.Parameters.Add(new SqliteParameter { Value = table });
+            int key = Array.FindIndex(names, nm => string.Equals(nm, cmd.ExecuteScalar() as string, StringComparison.OrdinalIgnoreCase));
+            if (key < 0) return;
+            cmd.CommandText = "SELECT max(ifnull((SELECT seq FROM sqlite_sequence WHERE name = ?), 0), ifnull((SELECT max(rowid) FROM \"" + table + "\"), 0)) + 1";
+            edit[key] = cmd.ExecuteScalar();
+            dirty[key] = true;
         }
 
         public void CancelUpdate()

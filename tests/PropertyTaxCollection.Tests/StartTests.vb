@@ -6,8 +6,8 @@ Public Class StartTests
     Public Sub MainWindowShowsTheMunicipalityAndSearchesByLastName()
         OpenNewDatabase()
         Execute("Update MunicipalityInfo Set Municipality = 'Town of Salem', County = 'Kenosha'")
-        Execute("Insert Into Parcels (ParcelNumber, PR, LastName, FirstName, BillNumber, Address1, Address2, PhysicalAddress, TaxAmount, BalanceDue) Values ('001-0001', 'R', 'SMITH', 'JOHN', '1001', '1 Main St', '', '1 Main St', 1000, 1000)")
-        Execute("Insert Into Parcels (ParcelNumber, PR, LastName, FirstName, BillNumber, Address1, Address2, PhysicalAddress, TaxAmount, BalanceDue) Values ('001-0002', 'P', 'JONES', 'ANN', '1002', '2 Main St', '', '2 Main St', 500, 500)")
+        AddParcel("001-0001", "R", "SMITH", "JOHN", 1000)
+        AddParcel("001-0002", "P", "JONES", "ANN", 500)
         PropertyTaxCollection.modMain.SetupAndOpenConnection()
 
         Using form As New PropertyTaxCollection.frmMain
