@@ -124,7 +124,7 @@ Module modMain
     End Function
 
     ''' <summary>
-    ''' Adds one row to Payments and returns its PaymentID.
+    ''' Adds one row to Payments, with the desk's bank code, and returns its PaymentID.
     ''' </summary>
     Public Function CreatePayment(ByVal ParcelNumber As String, ByVal PaidBy As String, ByVal CheckNumber As String, ByVal AmountPaid As Double, _
                                   ByVal BatchNumber As Integer, ByVal ReceiptNumber As Integer, ByVal ReceiptDate As Date, ByVal TransactionDate As Date, _
@@ -150,6 +150,7 @@ Module modMain
         rs.Fields("OtherDescription").Value = OtherDescription
         rs.Fields("PostMarkDecember").Value = PostMarkDecember
         rs.Fields("ReceiptNote").Value = ReceiptNote
+        rs.Fields("BankCode").Value = ServerSettings.BankCode
         rs.Update()
         CreatePayment = rs.Fields("PaymentID").Value
         rs.Close()
