@@ -18,6 +18,7 @@ Partial Class frmDBBackup
     Friend WithEvents btnBackup As System.Windows.Forms.Button
     Friend WithEvents btnCancel As System.Windows.Forms.Button
     Friend WithEvents dlgFolder As System.Windows.Forms.FolderBrowserDialog
+    Friend WithEvents chkYears As System.Windows.Forms.CheckBox
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
@@ -35,6 +36,7 @@ Partial Class frmDBBackup
         Me.btnBackup = New System.Windows.Forms.Button
         Me.btnCancel = New System.Windows.Forms.Button
         Me.dlgFolder = New System.Windows.Forms.FolderBrowserDialog
+        Me.chkYears = New System.Windows.Forms.CheckBox
         Me.fraDestination.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -101,6 +103,14 @@ Partial Class frmDBBackup
         Me.btnCancel.TabIndex = 2
         Me.btnCancel.Text = "Cancel"
         '
+        'chkYears
+        '
+        Me.chkYears.Location = New System.Drawing.Point(16, 104)
+        Me.chkYears.Name = "chkYears"
+        Me.chkYears.Size = New System.Drawing.Size(232, 32)
+        Me.chkYears.TabIndex = 3
+        Me.chkYears.Text = "Also write this and last year's data to BackupDisk1"
+        '
         'dlgFolder
         '
         Me.dlgFolder.Description = "Choose the folder for the backup"
@@ -115,6 +125,7 @@ Partial Class frmDBBackup
         Me.Controls.Add(Me.fraDestination)
         Me.Controls.Add(Me.btnBackup)
         Me.Controls.Add(Me.btnCancel)
+        Me.Controls.Add(Me.chkYears)
         Me.FormBorderStyle = System.Windows.Forms.FormBorderStyle.FixedDialog
         Me.MaximizeBox = False
         Me.MinimizeBox = False

@@ -45,6 +45,8 @@ Public Class frmDBBackup
             Exit Sub
         End Try
 
+        ' The year-end file BackupDisk1 in the same folder carries this and last year's records.
+        If chkYears.Checked AndAlso Not BackupYears(folder & "\BackupDisk1") Then Exit Sub
         If Backup(destination) Then
             DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()

@@ -41,7 +41,8 @@ Public Class frmDBRestore
         gnRetVal = MsgBox("The current database will be replaced by the backup. Continue?", MsgBoxStyle.YesNo + MsgBoxStyle.Question, "Property Tax Collection")
         If gnRetVal = vbNo Then Exit Sub
 
-        If Restore(source) Then
+        ' A year-end file (BackupDisk1, see frmDBBackup) is read record by record into both years.
+        If If(Path.GetFileName(source).StartsWith("BackupDisk"), RestoreYears(source), Restore(source)) Then
             MsgBox("Restore Successful!", vbOKOnly, "Restore Database Message")
             DialogResult = System.Windows.Forms.DialogResult.OK
             Me.Close()

@@ -148,6 +148,7 @@ Public Class frmEditBatch
                     "ReceiptDate = ?, " & _
                     "OtherDescription = ?, " & _
                     "PostMarkDecember = ?, " & _
+                    "TransactionDate = ?, " & _
                       "BatchNumber = ? " & _
                       "Where PaymentID = ? ; "
 
@@ -162,6 +163,8 @@ Public Class frmEditBatch
                 cmd.Parameters.Append(cmd.CreateParameter("", DataTypeEnum.adDate, ParameterDirectionEnum.adParamInput, 0, CDate(Payment.ReceiptDate)))
                 cmd.Parameters.Append(TextParameter(cmd, Payment.OtherDescription))
                 cmd.Parameters.Append(cmd.CreateParameter("", DataTypeEnum.adBoolean, ParameterDirectionEnum.adParamInput, 0, CBool(Payment.PMD)))
+                ' The date the payment counts on follows the edited receipt date and postmark, as at posting.
+                cmd.Parameters.Append(cmd.CreateParameter("", DataTypeEnum.adDate, ParameterDirectionEnum.adParamInput, 0, frmProcess.PostDateFor(CDate(Payment.ReceiptDate), Payment.PMD)))
                 ' The batch number is written from Payment, which starts as the batch shown on
                 ' this screen.
                 cmd.Parameters.Append(cmd.CreateParameter("", DataTypeEnum.adInteger, ParameterDirectionEnum.adParamInput, 0, Payment.BatchNumber))

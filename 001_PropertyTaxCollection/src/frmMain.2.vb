@@ -10,9 +10,8 @@ Partial Public Class frmMain
         Dim xRS As ADODB.Recordset = Nothing
         Dim SelectQuery As String
 
-        ' The label text is implicitly converted to the count field, so the label must hold a
-        ' number.
-        DataForMultipleSelectedParcelScreen.NumberOfParcelsSelected = lblParcelsSelected.Text
+        ' The count, not the label's "N Parcels Selected" text, which does not convert to a number.
+        DataForMultipleSelectedParcelScreen.NumberOfParcelsSelected = lstSelectedItems.Items.Count
 
         With DataForMultipleSelectedParcelScreen
             ' Totals are reset first so repeated calls do not add onto the previous selection.

@@ -14,9 +14,8 @@ Partial Public Class frmPayment
             ' Parses through Double and then rounds to Integer, so "12.6" becomes 13 and "2.5"
             ' becomes 2.
             Payment.BatchNumber = CInt(CDbl(txtBatchNumber.Text))
-            ' Doubles each apostrophe, so O'BRIEN is stored as O''BRIEN, the form a quoted SQL
-            ' literal expects.
-            Payment.PaidBy = Replace(Trim(txtPaidBy.Text), "'", "''")
+            ' Stored as typed: frmEditBatch writes it through a parameter, so O'BRIEN stays O'BRIEN.
+            Payment.PaidBy = Trim(txtPaidBy.Text)
 
             Payment.CheckNumber = txtCheckNumber.Text
             ' Takes the picker's displayed short-date text, so its format follows the machine's

@@ -316,7 +316,7 @@ Partial Public Class frmProcess
     ''' for a receipt from Feb 1 to the setup's "Post Feb. Payments in Jan. until" day, otherwise
     ''' the receipt date.
     ''' </summary>
-    Private Function PostDateFor(ByVal dReceiptDate As Date, ByVal bPostMarkDecember As Boolean) As Date
+    Friend Shared Function PostDateFor(ByVal dReceiptDate As Date, ByVal bPostMarkDecember As Boolean) As Date
         If bPostMarkDecember Then Return DateSerial(dReceiptDate.Year - 1, 12, 31)
         If ServerSettings.UseJanPostDate And dReceiptDate.Month = 2 And dReceiptDate.Day <= ServerSettings.JanPostDate Then Return DateSerial(dReceiptDate.Year, 1, 31)
         Return dReceiptDate.Date

@@ -41,6 +41,50 @@ Module modBackup
     End Function
 
     ''' <summary>
+    ''' Writes the year-end backup file: this year's records ("C"), then the previous-year
+    ''' database's ("P") when it exists, and the "+" end line. This year is open again afterwards.
+    ''' </summary>
+    Public Function BackupYears(ByVal destination As String) As Boolean
+        Try
+            FileOpen(1, destination, OpenMode.Output, OpenAccess.Write)
+            MoveYear("C")
+            If IO.File.Exists(LocalSettings.PreviousYearDatabasePath) Then
+                SetupAndOpenConnectionPrevYear()
+                MoveYear("P")
+            End If
+            Print(1, "+")
+            Return True
+        Catch ex As Exception
+            MsgBox("Error while attempting to backup database.  Please contact support.", vbOKOnly, "Backup Database Message")
+            Return False
+        Finally
+            FileClose(1)
+            SetupAndOpenConnection()
+        End Try
+    End Function
+
+    ''' <summary>
+    ''' The settings rows, then every parcel, payment and address change of the open database.
+    ''' </summary>
+    Private Sub MoveYear(ByVal TheYear As String)
+        Dim rs As ADODB.Recordset
+
+        MoveSimpleData(TheYear)
+        rs = cnn.Execute("Select * From Parcels;")
+        Do While Not rs.EOF
+            MoveParcelRecord(rs, TheYear)
+        Loop
+        rs = cnn.Execute("Select * From Payments;")
+        Do While Not rs.EOF
+            MovePaymentRecord(rs, TheYear)
+        Loop
+        rs = cnn.Execute("Select * From ChangedAddresses;")
+        Do While Not rs.EOF
+            MoveAddressChangeRecord(rs, TheYear)
+        Loop
+    End Sub
+
+    ''' <summary>
     ''' Returns True only when FreeSpace equals Size. On False, CancelBackup tells the caller
     ''' whether the user declined (True) or the files were erased (False).
     ''' </summary>

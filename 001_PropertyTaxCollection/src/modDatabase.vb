@@ -50,8 +50,8 @@ Module modDatabase
                 ' This runs before the general fills below, so the rows it dates are no longer
                 ' missing and keep the 1/31 date.
                 If useJanPostDate Then
-                    ' Set PostDate for all dates 
-                    dbCommand.CommandText = "UPDATE Payments SET TransactionDate = DateValue('1/31/' & YEAR(ReceiptDate)) WHERE ReceiptDate >= DateValue('2/1/' & Year(ReceiptDate)) and ReceiptDate <= DateAdd(""d"", (SELECT TOP 1 JanPostDate FROM SystemSettings), ReceiptDate)and (TransactionDate = #12:00:00 AM# or TransactionDate is null)"
+                    ' Receipts from Feb 1 to Feb JanPostDate count on Jan 31.
+                    dbCommand.CommandText = "UPDATE Payments SET TransactionDate = DateValue('1/31/' & YEAR(ReceiptDate)) WHERE ReceiptDate >= DateValue('2/1/' & Year(ReceiptDate)) and ReceiptDate <= DateAdd(""d"", (SELECT TOP 1 JanPostDate FROM SystemSettings) - 1, DateValue('2/1/' & Year(ReceiptDate)))and (TransactionDate = #12:00:00 AM# or TransactionDate is null)"
                     dbCommand.ExecuteNonQuery()
                 End If
 

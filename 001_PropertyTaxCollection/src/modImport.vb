@@ -470,7 +470,12 @@ Module modImport
             w = Nothing
 
             MessageBox.Show("An error occured processing the following lines from the import file.")
-            Process.Start("notepad.exe", f.FullName)
+            ' Where there is no Notepad (Linux), the lines are shown in a message instead.
+            Try
+                Process.Start("notepad.exe", f.FullName)
+            Catch ex As System.ComponentModel.Win32Exception
+                MsgBox(File.ReadAllText(f.FullName), MsgBoxStyle.Information, f.FullName)
+            End Try
         End If
     End Sub
 

@@ -173,7 +173,7 @@ Partial Module modReports
         Loop
 
 
-        StrSQL = "Select * From Payments Where BatchNumber = " & CInt(BatchNumber) & " and (CheckNumber <> 'CASH' and CheckNumber <> 'CREDIT' and CheckNumber <> '' and CheckNumber <> null) Order By ReceiptNumber;"
+        StrSQL = "Select * From Payments Where BatchNumber = " & CInt(BatchNumber) & " and (CheckNumber <> 'CASH' and CheckNumber <> 'CREDIT' and CheckNumber <> '' and CheckNumber Is Not Null) Order By ReceiptNumber;"
 
       rsPayments = cnn.Execute(StrSQL)
 

@@ -62,6 +62,44 @@ Module modRestore
     End Function
 
     ''' <summary>
+    ''' Reads a year-end backup file (modBackup.BackupYears): its "C" records replace this year's
+    ''' data, and the first "P" record moves the rest into the previous-year database
+    ''' (SwitchToPrevDB). The "+" and disk number lines are skipped. This year is open afterwards.
+    ''' </summary>
+    Public Function RestoreYears(ByVal source As String) As Boolean
+        Dim line As String
+        Dim code As String
+
+        Try
+            TheYear = "C"
+            EmptyDB("C")
+            FileOpen(1, source, OpenMode.Input, OpenAccess.Read)
+            Do Until EOF(1)
+                line = LineInput(1)
+                ' The first field is the record type and the year, e.g. "PC" or "TP".
+                code = CustumFunctions.GetNextField(line, D)
+                If Len(code) = 2 Then
+                    If Right(code, 1) = "P" And TheYear = "C" Then SwitchToPrevDB()
+                    Select Case Left(code, 1)
+                        Case "M" : RestoreMuniInfo(line)
+                        Case "S" : RestoreSysInfo(line)
+                        Case "P" : RestoreParcel(line)
+                        Case "T" : RestorePayment(line)
+                        Case "A" : RestoreAddressChange(line)
+                    End Select
+                End If
+            Loop
+            Return True
+        Catch ex As Exception
+            MsgBox("Error while attempting to restore database.  Please contact support.", , "Restore Database Message")
+            Return False
+        Finally
+            FileClose(1)
+            SetupAndOpenConnection()
+        End Try
+    End Function
+
+    ''' <summary>
     ''' Clears the three per-parcel tables on the database cnn is open on. ChangedAddresses and
     ''' Payments both carry a ParcelNumber, so they are emptied before Parcels. MunicipalityInfo and
     ''' SystemSettings are kept, since the restore routines update their existing rows rather than
