@@ -22,19 +22,26 @@ Public Class DatabaseTests
     End Sub
 
     <Fact>
-    Public Sub ChangedAddressSavedThroughXpoReadsBack()
+    Public Sub AddressChangesSavedThroughXpoAreListedByTheAddressChangeReport()
         OpenNewDatabase()
-        Dim change As New PropertyTaxCollection.Data.ChangedAddress
-        change.ParcelNumber = "001-0001"
-        change.NewAddress1 = "9 Elm St"
-        change.NewCity = "Salem"
-        change.Date = #3/4/2015#
-        change.Save()
+        Execute("Update MunicipalityInfo Set Municipality = 'Town of Salem', County = 'Kenosha'")
+        PropertyTaxCollection.modSettings.LoadMunicipalitySettings()
+        For Each street As String In {"9 Elm St", "4 Oak Ave"}
+            Dim change As New PropertyTaxCollection.Data.ChangedAddress
+            change.ParcelNumber = "001-0001"
+            change.NewAddress1 = street
+            change.NewCity = "Salem"
+            change.Date = #3/4/2015#
+            change.Save()
+        Next
 
-        Dim saved = New DevExpress.Xpo.XPCollection(Of PropertyTaxCollection.Data.ChangedAddress)(DevExpress.Xpo.XpoDefault.Session).Single()
-        Assert.Equal("9 Elm St", saved.NewAddress1)
-        Assert.Equal(#3/4/2015#, saved.Date)
-        Assert.Equal("Salem,  ", saved.NewCityStateZip)
+        Dim saved = New DevExpress.Xpo.XPCollection(Of PropertyTaxCollection.Data.ChangedAddress)(DevExpress.Xpo.XpoDefault.Session)
+        Assert.Equal(#3/4/2015#, saved(0).Date)
+        Dim report As String = New PropertyTaxCollection.AddressChangeReport().RenderText()
+        Assert.Contains("Municipality: Town of Salem, Kenosha", report)
+        Assert.Contains("9 Elm St", report)
+        Assert.Contains("4 Oak Ave", report)
+        Assert.Contains("Rows: 2", report)
     End Sub
 
 End Class
