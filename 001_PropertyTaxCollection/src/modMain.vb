@@ -72,10 +72,7 @@ Module modMain
     ''' settings that it holds.
     ''' </summary>
     Public Sub SetupAndOpenConnection()
-        CloseConnection()
-        modDatabase.CheckDbSchema(ConnectionString(LocalSettings.DatabasePath))
-        cnn = New ADODB.Connection
-        cnn.Open(ConnectionString(LocalSettings.DatabasePath))
+        OpenConnection(LocalSettings.DatabasePath)
         InitXpo()
         glPreviousYearMode = False
         LoadServerSettings()
@@ -84,15 +81,18 @@ Module modMain
     End Sub
 
     Public Sub SetupAndOpenConnectionPrevYear()
-        CloseConnection()
-        ' Revision 3.2.34: an older previous-year file gets the columns the program reads.
-        modDatabase.CheckDbSchema(ConnectionString(LocalSettings.PreviousYearDatabasePath))
-        cnn = New ADODB.Connection
-        cnn.Open(ConnectionString(LocalSettings.PreviousYearDatabasePath))
+        OpenConnection(LocalSettings.PreviousYearDatabasePath)
     End Sub
 
-    Private Sub CloseConnection()
+    ''' <summary>
+    ''' Closes cnn if open, brings the database's design up to date (revision 3.2.34: an older
+    ''' previous-year file too gets the columns the program reads) and opens cnn on it.
+    ''' </summary>
+    Private Sub OpenConnection(ByVal DatabasePath As String)
         If cnn IsNot Nothing AndAlso cnn.State <> ADODB.ObjectStateEnum.adStateClosed Then cnn.Close()
+        modDatabase.CheckDbSchema(ConnectionString(DatabasePath))
+        cnn = New ADODB.Connection
+        cnn.Open(ConnectionString(DatabasePath))
     End Sub
 
     Public Function PaymentsExist(ByVal BatchNumber As Integer) As Boolean

@@ -28,7 +28,8 @@ namespace JetSqlite
             return cn;
         }
 
-        internal static string PathOf(string connectionString)
+        // The database file a connection string names, with '/' for the separator.
+        public static string PathOf(string connectionString)
         {
             string path = connectionString.Trim();
             if (path.Contains("="))
@@ -50,7 +51,7 @@ namespace JetSqlite
         public static object ToDb(object value)
         {
             if (value == null || value is DBNull) return DBNull.Value;
-            if (value is DateTime d) return d.ToString("yyyy-MM-dd HH:mm:ss", CultureInfo.InvariantCulture);
+            if (value is DateTime d) return Iso(d);
             if (value is bool b) return b ? -1L : 0L;
             if (value is Enum) return Convert.ToInt64(value);
             if (value is char c) return c.ToString();

@@ -106,8 +106,7 @@ namespace DevExpress.Xpo
         private SqliteConnection Open(Type type)
         {
             bool autoCreate = _dataLayer.AutoCreate == AutoCreateOption.DatabaseAndSchema;
-            string cs = _dataLayer.ConnectionString;
-            string path = cs.Substring(cs.IndexOf("Data Source=", StringComparison.OrdinalIgnoreCase) + 12).Replace('\\', '/');
+            string path = JetDatabase.PathOf(_dataLayer.ConnectionString);
             if (autoCreate && !File.Exists(path))
                 SqliteConnection.CreateFile(path);
             SqliteConnection cn = JetDatabase.Open(_dataLayer.ConnectionString);
