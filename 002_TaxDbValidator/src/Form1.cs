@@ -467,7 +467,7 @@ namespace TaxDbValidator
                     parcel.SecondPayment = Convert.ToDecimal(BlankToZero(input.Substring(922, 10).Trim())) / 100;
                     parcel.ThirdPayment = Convert.ToDecimal(BlankToZero(input.Substring(932, 10).Trim())) / 100;
                     parcel.EFMV = Convert.ToDecimal(BlankToZero(input.Substring(942, 10).Trim())) / 100;
-                    parcel.PhysicalAddress = input.Substring(952).Trim().TrimEnd('.').Trim();
+                    parcel.PhysicalAddress = input.Substring(952, Math.Min(40, input.Length - 952)).Trim().TrimEnd('.').Trim();
                     #endregion
                   
                     //Change to match the latest version of the parcel record.

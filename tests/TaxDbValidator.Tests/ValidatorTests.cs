@@ -37,7 +37,7 @@ public class ValidatorTests
         return new string(line);
     }
 
-    static string Parcel(string number, string lastName, string taxCents) => Line(952, 0, "R", 1, number, 31, lastName, 371, taxCents) + "1 MAIN ST";
+    static string Parcel(string number, string lastName, string taxCents) => Line(1002, 0, "R", 1, number, 31, lastName, 371, taxCents, 952, "40 ELM ST", 992, "0000050000");
     static string Payment(string number, string receipt, string amountCents) => Line(179, 1, number, 51, receipt, 61, "01152025", 69, amountCents, 89, "1234", 99, "PAYER", 159, "ABC", 162, "3", 170, "1", 171, "01152025");
 
     static T Field<T>(object form, string name) => (T)form.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(form);
@@ -73,6 +73,7 @@ public class ValidatorTests
 
         Assert.True(File.Exists(Path.Combine(folder, "PropertyTaxCollection_Old.mdb")));
         Assert.Equal("550", Query(database, "SELECT TaxAmount FROM Parcels WHERE ParcelNumber = '001-0003'"));
+        Assert.Equal("40 ELM ST", Query(database, "SELECT PhysicalAddress FROM Parcels WHERE ParcelNumber = '001-0003'"));
         Assert.Equal("001-0003", Query(database, "SELECT ParcelNumber FROM Payments WHERE ReceiptNumber = 1002"));
         Assert.Equal("600", Query(database, "SELECT BalanceDue FROM Parcels WHERE ParcelNumber = '001-0001'"));
         string log = File.ReadAllText(Directory.GetFiles(folder, "Log_*.txt").Single());
