@@ -225,6 +225,12 @@ Public Class ImportExportTests
     <Fact>
     Public Sub TransferToMunicipalityWritesTheThirdPartyFileOfTheBatch()
         ClosedBatchOfPayments()
+        ' Batch 1 also holds a lottery credit change, saved by the parcel screen's own routine.
+        Dim parcelScreen As New frmProcess
+        gcParcelToProcess = "001-0002"
+        parcelScreen.lblLotteryCreditClaimed.Text = "75"
+        GetType(frmProcess).GetField("BatchToPostTo", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(parcelScreen, 1)
+        GetType(frmProcess).GetMethod("SaveLotteryCredit", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(parcelScreen, Nothing)
         CreatePayment("001-0001", "Later", "CASH", 50, 2, 9, #2/3/2015#, #2/3/2015#, "N/A", "AB", 0, "", 0, "", False, "")
         Execute("Update SystemSettings Set BatchNumber = 3")
         modSettings.LoadServerSettings()
@@ -237,9 +243,11 @@ Public Class ImportExportTests
         End Using
 
         Dim lines() As String = File.ReadAllLines(ExportFile())
-        Assert.Equal(2, lines.Length)
+        Assert.Equal(3, lines.Length)
         Assert.StartsWith("001-0001".PadRight(30) & "02/01/2015" & "7".PadLeft(10) & "400.00".PadLeft(10) & "0".PadLeft(10) & "0.00".PadLeft(10), lines(0))
         Assert.Equal("001-0002".PadRight(30) & "02/02/2015" & "8".PadLeft(10) & "500.00".PadLeft(10), lines(1).Substring(0, 60))
+        Assert.Equal("001-0002".PadRight(30) & Date.Today.ToString("MM/dd/yyyy"), lines(2).Substring(0, 40))
+        Assert.Equal("N/A".PadLeft(10) & "N", lines(2).Substring(213, 11))
     End Sub
 
     <Fact>

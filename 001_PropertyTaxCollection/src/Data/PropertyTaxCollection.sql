@@ -125,15 +125,15 @@ CREATE TABLE Parcels (
 );
 
 -- Pet licences use ParcelNumber '-999999', which has no Parcels row.
--- The amounts default to 0 because frmProcess.SaveLotteryCredit inserts rows with only
--- ParcelNumber, BatchNumber and TransactionDate, and SpecialCodesReport and ThirdPartyExport
--- then do arithmetic on those rows' amounts.
+-- The amounts default to 0, ReceiptDate to the day and PetType to 'N/A' (a tax row) because
+-- frmProcess.SaveLotteryCredit inserts rows with only ParcelNumber, BatchNumber and
+-- TransactionDate, and SpecialCodesReport and ThirdPartyExport then read those fields.
 CREATE TABLE Payments (
     PaymentID INTEGER PRIMARY KEY AUTOINCREMENT,
     BatchNumber LONG,
     ParcelNumber TEXT(30),
     ReceiptNumber LONG,
-    ReceiptDate DATETIME,
+    ReceiptDate DATETIME DEFAULT (datetime('now', 'localtime', 'start of day')),
     CheckNumber TEXT(20),
     OperatorInitials TEXT(10),
     AmountPaid CURRENCY DEFAULT 0,
@@ -142,7 +142,7 @@ CREATE TABLE Payments (
     OtherAmount CURRENCY DEFAULT 0,
     OtherDescription TEXT(50),
     PaidBy TEXT(60),
-    PetType TEXT(10),
+    PetType TEXT(10) DEFAULT 'N/A',
     PostMarkDecember BIT DEFAULT 0,
     BankCode TEXT(1),
     ReceiptNote TEXT(50)
