@@ -74,6 +74,8 @@ Partial Public Class frmMain
             Dim dlgEditBatch As New frmEditBatch
 
             dlgEditBatch.ShowDialog()
+            ' Mono raises no Activated when a dialog closes; this shows the working batch.
+            frmMain_Activated(Me, EventArgs.Empty)
 
             ' The search is rerun only when search text is present, because editing a batch may
             ' change the payments it shows. Selections are refreshed either way.

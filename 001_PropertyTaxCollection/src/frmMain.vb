@@ -50,6 +50,8 @@ Partial Public Class frmMain
         Dim oSetup As New frmSetup
 
         oSetup.ShowDialog()
+        ' Mono raises no Activated when a dialog closes; this shows or hides the auto transfer item.
+        frmMain_Activated(Me, EventArgs.Empty)
 
         If oSetup.DialogResult = Windows.Forms.DialogResult.OK Then
             'adds default export option

@@ -515,7 +515,6 @@ Public Class PostingTests
                     ChooseBatch(1)
                     Answer("frmEditBatch", Sub(f) CType(f, frmEditBatch).btnAddPayment.PerformClick())
                     main.mnuEditBatch.PerformClick()
-                    Raise(main, "OnActivated")
                     working.Add(main.lblWorkingBatch.Text & " " & main.btnReturnToCurrentBatch.Visible.ToString())
                     For Each batch In {1, 2}
                         SelectParcels(main, "100-02")

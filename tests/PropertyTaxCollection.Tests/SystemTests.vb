@@ -132,14 +132,18 @@ Public Class SystemTests
             {"txtMailFrom", "desk@salem.gov"}, {"txtMailTo", "county@kenosha.gov"}, {"txtMailCC", "clerk@salem.gov"},
             {"txtMailSubject", "Batch"}, {"txtMailBody", "Attached"}, {"txtMailSmtpClient", "127.0.0.1"}}
         Try
-            Using form As New frmSetup
-                form.Show()
-                fields("cboPrinters") = form.cboPrinters.Items(form.cboPrinters.Items.Count - 1)
-                For Each field In fields
-                    Dim c As Object = Member(form, field.Key)
-                    If TypeOf field.Value Is Boolean Then c.Checked = field.Value Else c.Text = field.Value
-                Next
-                form.btnOK.PerformClick()
+            ' Setup is opened from the main window, whose auto transfer item follows it at once.
+            Using main As New frmMain, replies As IDisposable = Answer(Sub(form As Form)
+                                                  fields("cboPrinters") = CType(form, frmSetup).cboPrinters.Items(CType(form, frmSetup).cboPrinters.Items.Count - 1)
+                                                  For Each field In fields
+                                                      Dim c As Object = Member(form, field.Key)
+                                                      If TypeOf field.Value Is Boolean Then c.Checked = field.Value Else c.Text = field.Value
+                                                  Next
+                                                  CType(form, frmSetup).btnOK.PerformClick()
+                                              End Sub)
+                main.Show()
+                main.mnuSetup.PerformClick()
+                Assert.True(main.mnuTransferDataToCountyAuto.Visible)
             End Using
 
             ' The next start reads the program's settings file and the database again.
