@@ -38,7 +38,8 @@ Public Class ReceiptTests
     <Fact>
     Public Sub ReceiptOfTheConfiguredTypeShowsParcelPayerAndAmount()
         OpenNewDatabase()
-        Dim parcel As String = "RC-" & Guid.NewGuid().ToString("N").Substring(0, 8)
+        ' Upper case: pdftotext reads a lower-case "ff" or "fi" back as one ligature character.
+        Dim parcel As String = "RC-" & Guid.NewGuid().ToString("N").Substring(0, 8).ToUpper()
         AddParcel(parcel, "R", "QUACKENBUSH", "ZELDA", 800)
         Execute("Update SystemSettings Set ReceiptType = 'D'")
         PropertyTaxCollection.modSettings.LoadServerSettings()
