@@ -808,9 +808,9 @@ namespace TaxDbValidator
 
         private void CloseConnection()
         {
-            OleDbConnection cn = GetConnection();
+            OleDbConnection cn = _Cn;
 
-            if (cn.State == ConnectionState.Open)
+            if (cn != null && cn.State == ConnectionState.Open)
                 cn.Close();
         }
 

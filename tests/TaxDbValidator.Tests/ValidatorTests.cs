@@ -42,6 +42,23 @@ public class ValidatorTests
 
     static T Field<T>(object form, string name) => (T)form.GetType().GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(form);
 
+    // Fills in the three paths, clicks Validate and closes the form when the worker thread ends.
+    static void Validate(string database, string taxFile, string paymentFile)
+    {
+        var form = (Form)Activator.CreateInstance(typeof(TaxDbValidator.Form1));
+        form.Shown += delegate
+        {
+            Field<TextBox>(form, "txtDatabase").Text = database;
+            Field<TextBox>(form, "txtTaxFile").Text = taxFile;
+            Field<TextBox>(form, "txtPaymentFile").Text = paymentFile;
+            Field<Button>(form, "cmdValidate").PerformClick();
+            var timer = new System.Windows.Forms.Timer { Interval = 100 };
+            timer.Tick += delegate { if (!Field<Thread>(form, "_ValidationThread").IsAlive) { timer.Stop(); form.Close(); } };
+            timer.Start();
+        };
+        Application.Run(form);
+    }
+
     [Fact]
     public void ValidateCompactsRestoresAndCorrectsTheDatabase()
     {
@@ -58,18 +75,7 @@ public class ValidatorTests
         string paymentFile = Path.Combine(folder, "payments.txt");
         File.WriteAllLines(paymentFile, new[] { Payment("001-0001", "1001", "40000"), Payment("001-0003", "1002", "20000") });
 
-        var form = (Form)Activator.CreateInstance(typeof(TaxDbValidator.Form1));
-        form.Shown += delegate
-        {
-            Field<TextBox>(form, "txtDatabase").Text = database;
-            Field<TextBox>(form, "txtTaxFile").Text = taxFile;
-            Field<TextBox>(form, "txtPaymentFile").Text = paymentFile;
-            Field<Button>(form, "cmdValidate").PerformClick();
-            var timer = new System.Windows.Forms.Timer { Interval = 100 };
-            timer.Tick += delegate { if (!Field<Thread>(form, "_ValidationThread").IsAlive) { timer.Stop(); form.Close(); } };
-            timer.Start();
-        };
-        Application.Run(form);
+        Validate(database, taxFile, paymentFile);
 
         Assert.True(File.Exists(Path.Combine(folder, "PropertyTaxCollection_Old.mdb")));
         Assert.Equal("550", Query(database, "SELECT TaxAmount FROM Parcels WHERE ParcelNumber = '001-0003'"));
@@ -79,5 +85,20 @@ public class ValidatorTests
         string log = File.ReadAllText(Directory.GetFiles(folder, "Log_*.txt").Single());
         Assert.Contains(log.Split('\n'), l => l.Contains("001-0002") && l.Contains("missing payments"));
         Assert.Equal("800", Query(database, "SELECT BalanceDue FROM Parcels WHERE ParcelNumber = '001-0002'"));
+    }
+
+    [Fact]
+    public void ValidateLogsTheFailureWhenTheDatabaseIsMissing()
+    {
+        string folder = Path.Combine(Path.GetTempPath(), "validator-" + Guid.NewGuid().ToString("N"));
+        Directory.CreateDirectory(folder);
+        string taxFile = Path.Combine(folder, "tax.txt");
+        File.WriteAllLines(taxFile, new[] { Parcel("001-0001", "SMITH", "100000") });
+
+        Validate(Path.Combine(folder, "Missing.mdb"), taxFile, taxFile);
+
+        string[] log = File.ReadAllLines(Directory.GetFiles(folder, "Log_*.txt").Single());
+        Assert.Contains("Repair failed with the following error.", log);
+        Assert.StartsWith("Fix completed at", log.Last());
     }
 }
