@@ -1,4 +1,4 @@
-// Stand-in for System.Data.OleDb (the Jet OLE DB provider) as used by 002_TaxDbValidator's Form1.cs:
+// Stand-in for System.Data.OleDb (the Jet OLE DB provider) as used by TaxDbValidator's Form1.cs:
 // a thin source shim over the SQLite database that the Jet stand-in (stubs/Jet, JetDatabase) opens.
 // The SQL goes through JetDatabase.Translate, parameters through ToDb, values read through FromDb.
 using System.Collections.Generic;

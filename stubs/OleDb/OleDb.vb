@@ -1,4 +1,4 @@
-' Stand-in for System.Data.OleDb (the Jet OLE DB provider) as used by 001_PropertyTaxCollection's
+' Stand-in for System.Data.OleDb (the Jet OLE DB provider) as used by PropertyTaxCollection's
 ' modDatabase.vb: a thin source shim over the SQLite database that the Jet stand-in (stubs/Jet,
 ' JetDatabase) opens. The SQL goes through JetDatabase.Translate, values read through FromDb.
 Imports JetSqlite

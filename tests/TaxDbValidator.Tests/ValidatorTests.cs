@@ -12,7 +12,7 @@ public class ValidatorTests
     static string Root()
     {
         var folder = new DirectoryInfo(AppDomain.CurrentDomain.BaseDirectory);
-        while (!Directory.Exists(Path.Combine(folder.FullName, "001_PropertyTaxCollection"))) folder = folder.Parent;
+        while (!Directory.Exists(Path.Combine(folder.FullName, "PropertyTaxCollection"))) folder = folder.Parent;
         return folder.FullName;
     }
 
@@ -66,7 +66,7 @@ public class ValidatorTests
         Directory.CreateDirectory(folder);
         string database = Path.Combine(folder, "PropertyTaxCollection.mdb");
         // The database as the program leaves it after its first start (CheckDbSchema adds TransactionDate).
-        Sqlite(database, File.ReadAllText(Path.Combine(Root(), "001_PropertyTaxCollection", "src", "Data", "PropertyTaxCollection.sql")) +
+        Sqlite(database, File.ReadAllText(Path.Combine(Root(), "PropertyTaxCollection", "src", "Data", "PropertyTaxCollection.sql")) +
             "ALTER TABLE Payments ADD COLUMN TransactionDate DATETIME;" +
             "INSERT INTO Parcels (MunicipalityID, PR, ParcelNumber, LastName, TaxAmount, LotteryCreditClaimed, BalanceDue) VALUES (1, 'R', '001-0001', 'SMITH', 1000, 0, 1000), (1, 'R', '001-0002', 'JONES', 800, 0, 300);" +
             "INSERT INTO Payments (BatchNumber, ParcelNumber, ReceiptNumber, ReceiptDate, AmountPaid, RefundAmount, PetType) VALUES (3, '001-0001', 1001, '2025-01-15 00:00:00', 400, 0, 'N/A');");
