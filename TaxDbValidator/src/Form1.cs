@@ -808,10 +808,8 @@ namespace TaxDbValidator
 
         private void CloseConnection()
         {
-            OleDbConnection cn = _Cn;
-
-            if (cn != null && cn.State == ConnectionState.Open)
-                cn.Close();
+            if (_Cn != null && _Cn.State == ConnectionState.Open)
+                _Cn.Close();
         }
 
         /// <summary>
