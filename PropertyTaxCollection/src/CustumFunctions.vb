@@ -10,7 +10,7 @@ Friend Module CustumFunctions
     Public Function PadL(ByVal str As String, ByVal ch As String, ByVal ln As Byte) As String
 
         str = Trim(str)
-        Dim strLen As Byte = Len(str)
+        Dim strLen As Integer = Len(str)
 
         If strLen > ln Then
 
@@ -39,7 +39,7 @@ Friend Module CustumFunctions
     Public Function PadR(ByVal str As String, ByVal ch As String, ByVal ln As Byte) As String
 
         str = Trim(str)
-        Dim strLen As Byte = Len(str)
+        Dim strLen As Integer = Len(str)
 
         If strLen > ln Then
 
@@ -170,16 +170,20 @@ Friend Module CustumFunctions
         Dim scope As New ManagementScope(ManagementPath.DefaultPath)
 
         query = New SelectQuery("Win32_LogicalDisk")
-        Dim searcher As New ManagementObjectSearcher(scope, query)
+        Using searcher As New ManagementObjectSearcher(scope, query)
         sDrive = String.Empty
 
         ' The loop does not stop at the first match, so with several CD drives the last one listed
         ' wins. With none the result is blank.
-        For Each mo In searcher.Get()
+        Using results As ManagementObjectCollection = searcher.Get()
+        For Each mo In results
             If mo("DriveType").ToString() = 5.ToString() Then
                 sDrive = mo("DeviceID").ToString()
             End If
+            mo.Dispose()
         Next
+        End Using
+        End Using
 
         Return sDrive
     End Function
