@@ -5,7 +5,7 @@ Public Class frmChooseImportFile
 
     Private Sub btnBrowse_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnBrowse.Click
         OpenFileDialog1.ShowDialog()
-        ' An empty FileName makes Import return False, which re-enables the button; otherwise it
+        ' An empty FileName or a missing file makes Import return False, which re-enables the button; otherwise it
         ' stays disabled.
         DisableScreen()
         If Not Import(OpenFileDialog1.FileName) Then
@@ -19,7 +19,7 @@ Public Class frmChooseImportFile
     End Sub
 
     ''' <summary>
-    ''' False only for an empty path; a missing file still returns True after the message.
+    ''' False for an empty path or a missing file (after the message).
     ''' </summary>
     Private Function Import(ByVal FilePath As String) As Boolean
         If FilePath <> "" Then
@@ -32,6 +32,7 @@ Public Class frmChooseImportFile
                 Me.Close()
             Else
                 gnRetVal = MsgBox("The file does not exist", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, "Import File")
+                Return False
             End If
             Return True
         Else
