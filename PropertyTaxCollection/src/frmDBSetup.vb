@@ -91,8 +91,13 @@ Public Class frmDBSetup
 
             dlg.Description = "Select new database location"
             If dlg.ShowDialog = Windows.Forms.DialogResult.OK Then
+                If File.Exists(String.Format("{0}\PropertyTaxCollection.mdb", dlg.SelectedPath.TrimEnd(Path.DirectorySeparatorChar))) Then
+                    MessageBox.Show("A Property Tax database already exists in this location.", "Database Exists!", _
+                                    MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    Exit Sub
+                End If
                 File.Copy(String.Format("{0}\Data\PropertyTaxCollection.mdb", AppDomain.CurrentDomain.BaseDirectory.TrimEnd(Path.DirectorySeparatorChar)), _
-                      String.Format("{0}\PropertyTaxCollection.mdb", dlg.SelectedPath.TrimEnd(Path.DirectorySeparatorChar), True))
+                      String.Format("{0}\PropertyTaxCollection.mdb", dlg.SelectedPath.TrimEnd(Path.DirectorySeparatorChar)))
                 txtDatabasePath.Text = String.Format("{0}\PropertyTaxCollection.mdb", dlg.SelectedPath.TrimEnd(Path.DirectorySeparatorChar))
             End If
 
