@@ -106,6 +106,7 @@ Public Class frmEditParcels
         ' An updatable cursor with optimistic locking lets the fields below be assigned; the row
         ' is locked only when Update runs.
         rs.Open(szSQL, cnn, ADODB.CursorTypeEnum.adOpenDynamic, ADODB.LockTypeEnum.adLockOptimistic)
+        Try
 
         With Me
             ' Text is passed unconverted, so the provider converts it to each column's type, and
@@ -167,8 +168,13 @@ Public Class frmEditParcels
         ' Nothing reaches the table until this call; an error before it leaves the stored row
         ' unchanged.
         rs.Update()
-        rs.Close()
-        rs = Nothing
+        Finally
+            If rs.State = ADODB.ObjectStateEnum.adStateOpen Then
+                If rs.EditMode <> ADODB.EditModeEnum.adEditNone Then rs.CancelUpdate()
+                rs.Close()
+            End If
+            rs = Nothing
+        End Try
         ' The form closes only after a successful Update; Cancel closes it without writing.
         Me.Close()
     End Sub

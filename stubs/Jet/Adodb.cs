@@ -13,6 +13,7 @@ namespace ADODB
     public enum CursorTypeEnum { adOpenDynamic = 2 }
     public enum LockTypeEnum { adLockOptimistic = 3 }
     public enum ObjectStateEnum { adStateClosed = 0, adStateOpen = 1 }
+    public enum EditModeEnum { adEditNone = 0, adEditInProgress = 1, adEditAdd = 2 }
     public enum CommandTypeEnum { adCmdText = 1 }
     public enum ExecuteOptionEnum { adExecuteNoRecords = 128 }
     public enum ParameterDirectionEnum { adParamInput = 1 }
@@ -111,6 +112,7 @@ namespace ADODB
         public Fields Fields => new Fields(this);
         public Field this[object Index] => Fields[Index];
         public ObjectStateEnum State => rows != null ? ObjectStateEnum.adStateOpen : ObjectStateEnum.adStateClosed;
+        public EditModeEnum EditMode => edit == null ? EditModeEnum.adEditNone : adding ? EditModeEnum.adEditAdd : EditModeEnum.adEditInProgress;
         public bool EOF => Rows.Count <= pos;
 
         List<object[]> Rows => rows ?? throw new InvalidOperationException("Operation is not allowed when the object is closed.");
