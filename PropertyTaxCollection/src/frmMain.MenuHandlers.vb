@@ -31,6 +31,7 @@ Partial Public Class frmMain
             SelectQuery = "Select * From Parcels Where ParcelNumber = '" & Replace(gcParcelToProcess, "'", "''") & "';"
             ' Single quotes in the parcel number are doubled in the query above, so 12'A is sent
             ' as '12''A'.
+            If Not xRS Is Nothing Then xRS.Close()
             xRS = cnn.Execute(SelectQuery)
             With xRS
                 ' A parcel number with no row in Parcels adds nothing to the totals.
@@ -208,6 +209,8 @@ Partial Public Class frmMain
                 If UCase(Microsoft.VisualBasic.Right(gcImportFile, 12)) <> "3RDPARTY.DAT" Then
                     Cursor = Cursors.Default
                     MsgBox("Error:Import Failed... 3RDPARTY.DAT is the only file that can be imported", , "Property Tax Collection")
+                    rsImportCheck.Close()
+                    rsImportCheck = Nothing
                     Exit Sub
                 End If
 
@@ -445,12 +448,16 @@ Partial Public Class frmMain
 
         If clsPassword = "8005550199" Or clsPassword = "18005550199" Or clsPassword = "800 555 0199" Or clsPassword = "1 800 555 0199" Or clsPassword = "800-555-0199" Or clsPassword = "1-800-555-0199" Then
             ' Only the first parcel in the selected list is opened for editing.
-            gcParcelToProcess = Me.lstSelectedItems.Items(0)
+            If Me.lstSelectedItems.Items.Count > 0 Then
+                gcParcelToProcess = Me.lstSelectedItems.Items(0)
 
 
-            Dim dlgEditParcels As New frmEditParcels
+                Dim dlgEditParcels As New frmEditParcels
 
-            dlgEditParcels.ShowDialog()
+                dlgEditParcels.ShowDialog()
+            Else
+                gnRetVal = MsgBox("There must be at least 1 parcel in the selected parcels list box", MsgBoxStyle.Information, "Property Tax Collection")
+            End If
 
         ElseIf Trim(clsPassword) <> "" Then
             gnRetVal = MsgBox("Invalid Password", MsgBoxStyle.Exclamation, "Property Tax Collection")
