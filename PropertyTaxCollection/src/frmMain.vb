@@ -379,14 +379,18 @@ Partial Public Class frmMain
         cmdSearch.Enabled = False
         Cursor = Cursors.WaitCursor
 
-        rs = cnn.Execute(sSQL)
+        Try
+            rs = cnn.Execute(sSQL)
 
-        LoadDataToGrid(rs)
-
-        cmdSearch.Enabled = True
-        Cursor = Cursors.Default
-        rs.Close()
-        rs = Nothing
+            LoadDataToGrid(rs)
+        Finally
+            cmdSearch.Enabled = True
+            Cursor = Cursors.Default
+            If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then
+                rs.Close()
+            End If
+            rs = Nothing
+        End Try
 
     End Sub
 
@@ -422,14 +426,14 @@ Partial Public Class frmMain
                 oItem.SubItems.Add("Other")
             End If
 
-            oItem.SubItems.Add(rs.Fields("LastName").Value)
-            oItem.SubItems.Add(rs.Fields("FirstName").Value)
+            oItem.SubItems.Add(Convert.ToString(rs.Fields("LastName").Value))
+            oItem.SubItems.Add(Convert.ToString(rs.Fields("FirstName").Value))
             oItem.SubItems.Add(FormatCurrency(CustumFunctions.NoNull(rs.Fields("BalanceDue").Value, "N"c), 2))
-            oItem.SubItems.Add(rs.Fields("BillNumber").Value)
+            oItem.SubItems.Add(Convert.ToString(rs.Fields("BillNumber").Value))
 
-            oItem.SubItems.Add(rs.Fields("Address1").Value)
-            oItem.SubItems.Add(rs.Fields("Address2").Value)
-            oItem.SubItems.Add(rs.Fields("PhysicalAddress").Value)
+            oItem.SubItems.Add(Convert.ToString(rs.Fields("Address1").Value))
+            oItem.SubItems.Add(Convert.ToString(rs.Fields("Address2").Value))
+            oItem.SubItems.Add(Convert.ToString(rs.Fields("PhysicalAddress").Value))
 
             ' Alternate rows are shaded, starting with the first row.
             If bShade = False Then
