@@ -40,9 +40,10 @@ Public Class frmMultipleParcelConfirmation
             ElseIf optSixthInstallment.Checked = True Then
                 DataFromMultipleSelectedParcelScreen.PaymentType = "SIXTH"
             Else
-                ' When no option is checked, PaymentType is not set here and the dialog still
-                ' closes with OK.
+                ' When no option is checked, PaymentType is not set here and the dialog stays
+                ' open.
                 MsgBox("Error finding payment option in multiple parcel selection screen ok", MsgBoxStyle.Information, "Property Tax Collection")
+                Exit Sub
             End If
 
             DataFromMultipleSelectedParcelScreen.CheckNumber = Trim(Me.txtCheckNumber.Text)
