@@ -92,6 +92,11 @@ Public Class frmOverpayment
             Return False
         End If
 
+        If Math.Round(CDbl(txtRefundAmount.Text), 2) < 0 Then
+            gnRetVal = MsgBox("Refund amount cannot be negative", MsgBoxStyle.Information, "Property Tax Collection")
+            Return False
+        End If
+
         If Not IsNumeric(txtOtherAmount.Text) Then
             gnRetVal = MsgBox("Other amount must be numeric", MsgBoxStyle.Information, "Property Tax Collection")
             Return False

@@ -347,14 +347,19 @@ Public Class PostingTests
                     Answer("frmOverpayment", Sub(f)
                                                  Dim o As frmOverpayment = f
                                                  o.optDog.Checked = True
+                                                 ' A pet amount above the overpayment leaves a negative refund, which is refused.
+                                                 o.txtPetAmount.Text = "40"
+                                                 o.btnOK.PerformClick()
                                                  o.txtPetAmount.Text = "10"
                                                  o.optCheck.Checked = True
                                                  o.btnOK.PerformClick()
                                              End Sub)
+                    Say("OK")
                     main.btnProcess.PerformClick()
                 End Using
             End Sub)
 
+        Assert.Equal({"Refund amount cannot be negative"}, Messages)
         Assert.Equal({"1020|20|CHECK|N/A|1", "10|0||DOG|1"}, Rows("AmountPaid, RefundAmount, RefundType, PetType, ReceiptNumber", "Payments Order By PaymentID"))
         Assert.Equal(0, Balance("100-01"))
     End Sub
