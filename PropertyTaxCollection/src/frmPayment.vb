@@ -59,13 +59,19 @@ Partial Public Class frmPayment
     End Sub
     ''' <summary>
     ''' Checks run in order and stop at the first failure, which focuses the field: blank parcel,
-    ''' then blank payer, then the database lookup, so the query runs only when both are filled in.
+    ''' then blank payer, then the database lookup, then a numeric batch number, so the query runs
+    ''' only when both are filled in.
     ''' </summary>
     Private Function FieldsAreValid() As Boolean
         If Trim(txtParcelNumber.Text) <> "" Then
             If Trim(txtPaidBy.Text) <> "" Then
                 If ParcelExists(Trim(txtParcelNumber.Text)) = True Then
-                    Return True
+                    If IsNumeric(txtBatchNumber.Text) AndAlso Math.Abs(CDbl(txtBatchNumber.Text)) < Integer.MaxValue Then
+                        Return True
+                    End If
+                    gnRetVal = MsgBox("Batch Number must be a number", MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation, "Property Tax Collection")
+                    txtBatchNumber.Select()
+                    txtBatchNumber.SelectAll()
                 Else
                     gnRetVal = MsgBox("This Parcel Number does not exists.", _
                     MsgBoxStyle.OKOnly + MsgBoxStyle.Exclamation, "Property Tax Collection")
