@@ -33,6 +33,18 @@ Partial Public Class frmProcess
         ElseIf Me.optSecondInstallment.Checked = True Then
             'Copy 2nd pay to transaction amount.
             Me.txtAmountPaid.Text = Me.lblPaySecondInstallment.Text
+        ElseIf Me.optThirdInstallment.Checked = True Then
+            'Copy 3rd pay to transaction amount.
+            Me.txtAmountPaid.Text = Me.lblPayThirdInstallment.Text
+        ElseIf Me.optFourthInstallment.Checked = True Then
+            'Copy 4th pay to transaction amount.
+            Me.txtAmountPaid.Text = Me.lblPayFourthInstallment.Text
+        ElseIf Me.optFifthInstallment.Checked = True Then
+            'Copy 5th pay to transaction amount.
+            Me.txtAmountPaid.Text = Me.lblPayFifthInstallment.Text
+        ElseIf Me.optSixthInstallment.Checked = True Then
+            'Copy 6th pay to transaction amount.
+            Me.txtAmountPaid.Text = Me.lblPaySixthInstallment.Text
         End If
         ' This re-reads the formatted label, so the returned total is already rounded to 2
         ' decimals.
@@ -59,7 +71,7 @@ Partial Public Class frmProcess
             lstSpecialAssessments.Items.Add(litem)
 
         End If
-        If Trim(CStr(rs.Fields("SpecialAssessmentCode2").Value)) <> "" Then
+        If Trim(CustumFunctions.NoNull(rs.Fields("SpecialAssessmentCode2").Value)) <> "" Then
 
             ssc = CStr(rs.Fields("SpecialAssessmentCode2").Value)
             litem = New ListViewItem(ssc)
@@ -68,7 +80,7 @@ Partial Public Class frmProcess
             lstSpecialAssessments.Items.Add(litem)
 
         End If
-        If Trim(CStr(rs.Fields("SpecialAssessmentCode3").Value)) <> "" Then
+        If Trim(CustumFunctions.NoNull(rs.Fields("SpecialAssessmentCode3").Value)) <> "" Then
 
             ssc = CStr(rs.Fields("SpecialAssessmentCode3").Value)
             litem = New ListViewItem(ssc)
@@ -77,7 +89,7 @@ Partial Public Class frmProcess
             lstSpecialAssessments.Items.Add(litem)
 
         End If
-        If Trim(CStr(rs.Fields("SpecialAssessmentCode4").Value)) <> "" Then
+        If Trim(CustumFunctions.NoNull(rs.Fields("SpecialAssessmentCode4").Value)) <> "" Then
 
             ssc = CStr(rs.Fields("SpecialAssessmentCode4").Value)
             litem = New ListViewItem(ssc)
@@ -86,7 +98,7 @@ Partial Public Class frmProcess
             lstSpecialAssessments.Items.Add(litem)
 
         End If
-        If Trim(CStr(rs.Fields("SpecialAssessmentCode5").Value)) <> "" Then
+        If Trim(CustumFunctions.NoNull(rs.Fields("SpecialAssessmentCode5").Value)) <> "" Then
 
             ssc = CStr(rs.Fields("SpecialAssessmentCode5").Value)
             litem = New ListViewItem(ssc)
@@ -95,7 +107,7 @@ Partial Public Class frmProcess
             lstSpecialAssessments.Items.Add(litem)
 
         End If
-        If Trim(CStr(rs.Fields("SpecialAssessmentCode6").Value)) <> "" Then
+        If Trim(CustumFunctions.NoNull(rs.Fields("SpecialAssessmentCode6").Value)) <> "" Then
 
             ssc = CStr(rs.Fields("SpecialAssessmentCode6").Value)
             litem = New ListViewItem(ssc)
@@ -104,7 +116,7 @@ Partial Public Class frmProcess
             lstSpecialAssessments.Items.Add(litem)
 
         End If
-        If Trim(CStr(rs.Fields("SpecialAssessmentCode7").Value)) <> "" Then
+        If Trim(CustumFunctions.NoNull(rs.Fields("SpecialAssessmentCode7").Value)) <> "" Then
 
             ssc = CStr(rs.Fields("SpecialAssessmentCode7").Value)
             litem = New ListViewItem(ssc)
@@ -113,7 +125,7 @@ Partial Public Class frmProcess
             lstSpecialAssessments.Items.Add(litem)
 
         End If
-        If Trim(CStr(rs.Fields("SpecialAssessmentCode8").Value)) <> "" Then
+        If Trim(CustumFunctions.NoNull(rs.Fields("SpecialAssessmentCode8").Value)) <> "" Then
 
             ssc = CStr(rs.Fields("SpecialAssessmentCode8").Value)
             litem = New ListViewItem(ssc)
@@ -122,7 +134,7 @@ Partial Public Class frmProcess
             lstSpecialAssessments.Items.Add(litem)
 
         End If
-        If Trim(CStr(rs.Fields("SpecialAssessmentCode9").Value)) <> "" Then
+        If Trim(CustumFunctions.NoNull(rs.Fields("SpecialAssessmentCode9").Value)) <> "" Then
 
             ssc = CStr(rs.Fields("SpecialAssessmentCode9").Value)
             litem = New ListViewItem(ssc)
@@ -131,7 +143,7 @@ Partial Public Class frmProcess
             lstSpecialAssessments.Items.Add(litem)
 
         End If
-        If Trim(CStr(rs.Fields("SpecialAssessmentCode10").Value)) <> "" Then
+        If Trim(CustumFunctions.NoNull(rs.Fields("SpecialAssessmentCode10").Value)) <> "" Then
 
             ssc = CStr(rs.Fields("SpecialAssessmentCode10").Value)
             litem = New ListViewItem(ssc)
@@ -164,7 +176,7 @@ Partial Public Class frmProcess
 
         lstPFCWoodlandTax.Items.Clear()
         lstPFCWoodlandTax.BeginUpdate()
-        If Trim(Rs.Fields("PWMCode1").Value) <> "" Then
+        If Trim(CustumFunctions.NoNull(Rs.Fields("PWMCode1").Value)) <> "" Then
             pwc = CStr(Rs.Fields("PWMCode1").Value)
             litem = New ListViewItem(pwc)
             litem.SubItems.Add(FormatCurrency(Rs.Fields("PWMTax1").Value, 2))
@@ -175,7 +187,7 @@ Partial Public Class frmProcess
             lstPFCWoodlandTax.Items.Add(litem)
         End If
 
-        If Trim(Rs.Fields("PWMCode2").Value) <> "" Then
+        If Trim(CustumFunctions.NoNull(Rs.Fields("PWMCode2").Value)) <> "" Then
             pwc = CStr(Rs.Fields("PWMCode2").Value)
             litem = New ListViewItem(pwc)
             litem.SubItems.Add(FormatCurrency(Rs.Fields("PWMTax2").Value, 2))
