@@ -219,7 +219,9 @@ Partial Public Class frmProcess
 
             ' In multi-parcel mode the posted amount may not exceed what is left of the total. For
             ' example, 500 left and 300 posted leaves 200.
-            If (DataFromMultipleSelectedParcelScreen.AmountLeftToPost - CDbl(txtAmountPaid.Text)) >= 0 Then
+            If Not AllFieldsAreValid() Then
+                ' AllFieldsAreValid has already shown the message and focused the field.
+            ElseIf (DataFromMultipleSelectedParcelScreen.AmountLeftToPost - CDbl(txtAmountPaid.Text)) >= 0 Then
 
                 Dim lAttempPost As Boolean
 
@@ -417,6 +419,7 @@ Partial Public Class frmProcess
 
         sql = "Select * From Parcels Where ParcelNumber = '" & Replace(gcParcelToProcess, "'", "''") & "';"
         rsUpdate.Open(sql, cnn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
+        Try
 
         If Trim(CStr(rsUpdate.Fields("LastName").Value)) <> Trim(txtLastName.Text) Or Trim(CStr(rsUpdate.Fields("FirstName").Value)) <> Trim(txtFirstName.Text) Or Trim(CStr(rsUpdate.Fields("Address1").Value)) <> Trim(txtAddress1.Text) Or Trim(CStr(rsUpdate.Fields("Address2").Value)) <> Trim(txtAddress2.Text) Or Trim(CStr(rsUpdate.Fields("City").Value)) <> Trim(txtCity.Text) Or Trim(CStr(rsUpdate.Fields("State").Value)) <> Trim(txtState.Text) Or Trim(CStr(rsUpdate.Fields("Zip").Value)) <> Trim(txtZip.Text) Or Trim(CStr(rsUpdate.Fields("PhysicalAddress").Value)) <> Trim(txtPhysicalAddress.Text) Then
 
@@ -471,6 +474,9 @@ Partial Public Class frmProcess
         Else
             gnRetVal = CInt(MsgBox("No changes were noted", MsgBoxStyle.Information, "Property Tax Collection"))
         End If
+        Finally
+            If rsUpdate IsNot Nothing AndAlso rsUpdate.State = ObjectStateEnum.adStateOpen Then rsUpdate.Close()
+        End Try
     End Sub
 
     Private Sub txtAmountPaid_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles txtAmountPaid.Leave
