@@ -72,6 +72,7 @@ Public Class frmSelectBatchRange
                 ' If Yes, close form and do export
                 ' If No, alert user and return to screen
             End If
+            frmCB.Dispose()
         End If
     End Sub
     ''' <summary>
@@ -85,9 +86,9 @@ Public Class frmSelectBatchRange
         ' Must be correct sequence
         If IsNumeric(txtFromBatch.Text) Then
             If IsNumeric(txtToBatch.Text) Then
-                ' IsNumeric accepts decimals, and CInt rounds them to even. "2.5" becomes 2 and
+                ' IsNumeric accepts decimals, and they are rounded to even. "2.5" becomes 2 and
                 ' "3.5" becomes 4.
-                If CInt(txtFromBatch.Text) <= CInt(txtToBatch.Text) Then
+                If Math.Round(CDbl(txtFromBatch.Text)) <= Math.Round(CDbl(txtToBatch.Text)) Then
                     ' check to see if this value exists in the first table
                     Dim rsRange As New ADODB.Recordset
                     Dim strRange As String
@@ -97,11 +98,12 @@ Public Class frmSelectBatchRange
                         ' Min over an empty table still returns one row holding Null. So the empty
                         ' table is caught here, not by EOF.
                         If IsNumeric(rsRange.Fields("BatchNumber").Value) Then
-                            If CInt(txtFromBatch.Text) >= rsRange.Fields("BatchNumber").Value Then
+                            If Math.Round(CDbl(txtFromBatch.Text)) >= rsRange.Fields("BatchNumber").Value Then
                                 ' check the second number
                                 strRange = "Select Max(BatchNumber) as BatchNumber From Payments;"
+                                rsRange.Close()
                                 rsRange = cnn.Execute(strRange)
-                                If CInt(txtToBatch.Text) <= rsRange.Fields("BatchNumber").Value Then
+                                If Math.Round(CDbl(txtToBatch.Text)) <= rsRange.Fields("BatchNumber").Value Then
                                     Return True
                                 Else
                                     ' second number is too high
