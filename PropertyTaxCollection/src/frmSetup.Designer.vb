@@ -1001,7 +1001,7 @@ Partial Class frmSetup
         '
         Me.txtPetExe.CharacterCasing = System.Windows.Forms.CharacterCasing.Upper
         Me.txtPetExe.Location = New System.Drawing.Point(16, 242)
-        Me.txtPetExe.MaxLength = 3
+        Me.txtPetExe.MaxLength = 32767
         Me.txtPetExe.Name = "txtPetExe"
         Me.txtPetExe.Size = New System.Drawing.Size(304, 20)
         Me.txtPetExe.TabIndex = 19
