@@ -512,6 +512,7 @@ Public Class frmSetup
             ' The full path is written; MaxLength applies only to typed input.
             txtPetExe.Text = ofd.FileName
         End If
+        ofd.Dispose()
 
     End Sub
 
