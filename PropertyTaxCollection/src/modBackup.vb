@@ -162,6 +162,7 @@ GetUpdates:
         ss += rs.Fields("State").Value & D
         ss += rs.Fields("Zip").Value & D
         ss += rs.Fields("County").Value & D & vbNewLine
+        rs.Close()
 
 
         rs = cnn.Execute("Select * From SystemSettings;")
@@ -183,6 +184,7 @@ GetUpdates:
         ss += rs.Fields("DisplayForceOverpaymentButton").Value & D
         ss += rs.Fields("UseSixPayments").Value & D
         ss += rs.Fields("SendRefundsFromBank").Value & D & vbNewLine
+        rs.Close()
 
         ' The count is in characters and includes the CrLf. Every Move routine adds to it, and
         ' CloseDisk resets it.
