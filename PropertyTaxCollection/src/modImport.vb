@@ -13,6 +13,12 @@ Module modImport
     ''' </summary>
     Private fgRefundsDue As Boolean = False
 
+    ''' <summary>
+    ''' Set by CreatePreviousYear when moving the data fails; CountyImport then stops before
+    ''' clearing this year's tables.
+    ''' </summary>
+    Private fgPreviousYearFailed As Boolean = False
+
     Sub CountyImport(ByVal ImportFilePath As String, Optional ByVal Appnd As Boolean = False)
 
         Dim ImportFile As FileInfo, TextRead As Integer
@@ -30,6 +36,7 @@ Module modImport
             Else
                 If gnRetVal = MsgBoxResult.Yes Then
                     CreatePreviousYear()
+                    If fgPreviousYearFailed Then Exit Sub
                 Else
 
                 End If
@@ -163,7 +170,7 @@ Module modImport
                     rs.Fields("TaxYear").Value = ParseString(LineValue, 4)
 
                     ' TaxYear keeps the year of the last imported row; if no row is imported it
-                    ' stays empty and is saved as empty.
+                    ' stays empty and the saved tax year is kept.
                     TaxYear = rs.Fields("TaxYear").Value
                     rs.Fields("DelinquentCode").Value = ParseString(LineValue, 1)
                     rs.Fields("FirstPayment").Value = BlankToZero(ParseString(LineValue, 10)) / 100
@@ -238,9 +245,16 @@ Module modImport
 
             ProcessMessage.Close()
 
+            If rs.EditMode <> EditModeEnum.adEditNone Then
+                rs.CancelUpdate()
+            End If
+            rs.Close()
+
         End Try
 
-        ServerSettings.TaxYear = TaxYear
+        If Not String.IsNullOrEmpty(TaxYear) Then
+            ServerSettings.TaxYear = TaxYear
+        End If
 
         SaveServerSettings()
 
@@ -424,12 +438,15 @@ Module modImport
                 pmd = DateTime.ParseExact(pmd, "MMddyyyy", Nothing)
 
                 If Not String.IsNullOrEmpty(cash) Then
-                    ' Cents to dollars; a blank cash or cc value stays an empty string and makes
-                    ' the subtraction below throw, so that line is logged.
+                    ' Cents to dollars; a blank cash or cc value counts as zero.
                     cash = Convert.ToDouble(cash) / 100
+                Else
+                    cash = "0"
                 End If
                 If Not String.IsNullOrEmpty(cc) Then
                     cc = Convert.ToDouble(cc) / 100
+                Else
+                    cc = "0"
                 End If
 
                 Dim pri = CreatePayment(pn, memo, check, cash - cc, ServerSettings.BatchNumber,
@@ -453,6 +470,8 @@ Module modImport
                 Catch : End Try
             End Try
         Loop
+
+        tr.Close()
 
         ProcessMessage.Close()
 
@@ -558,6 +577,7 @@ Module modImport
     End Function
 
     Private Sub CreatePreviousYear()
+        fgPreviousYearFailed = False
         Try
 
             Dim LastDB As FileInfo, CurrentDB As FileInfo
@@ -582,6 +602,7 @@ Module modImport
             "import the county data. Click OK to continue.", MsgBoxStyle.Information, "Property Tax Collection")
 
         Catch ex As Exception
+            fgPreviousYearFailed = True
             MsgBox(Err.Description, MsgBoxStyle.Information, "Property Tax Collection")
         Finally
             ' The connection is reopened whether or not the copy succeeded.

@@ -131,6 +131,13 @@ Public Class ImportExportTests
         Assert.Equal("SMITH", Scalar("Select LastName From Parcels Where ParcelNumber = '001-0001'"))
         Assert.Equal(1, ImportResults.NumberOfParcelsDropped)
         Assert.Equal("001-0001" & vbNewLine, ImportResults.DroppedParcelList)
+
+        ' Appending the same file again imports no row, and the saved tax year stays.
+        Using Answer("btnOK", "OK")
+            modImport.CountyImport(file, True)
+        End Using
+
+        Assert.Equal("2015", Scalar("Select TaxYear From SystemSettings"))
     End Sub
 
     <Fact>
@@ -145,6 +152,19 @@ Public Class ImportExportTests
 
         Assert.Equal("001-0001", Scalar("Select ParcelNumber From Parcels"))
         Assert.Equal(1L, Scalar("Select Count(*) From Payments"))
+    End Sub
+
+    <Fact>
+    Public Sub ACountyImportThatCannotMoveThisYearToLastYearLeavesTheDataAsItWas()
+        OpenNewDatabase()
+        AddParcel("001-0001", "R", "SMITH", "JOHN", 1000)
+        LocalSettings.PreviousYearDatabasePath = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName(), "PropertyTaxCollectionPrevYear.mdb")
+
+        Using Answer("Yes", "OK", "OK")
+            modImport.CountyImport(WriteLines(CountyLine("R", "001-0002", "JONES", 50000, 0, 0)), False)
+        End Using
+
+        Assert.Equal("001-0001", Scalar("Select ParcelNumber From Parcels"))
     End Sub
 
     <Fact>
@@ -179,15 +199,18 @@ Public Class ImportExportTests
     Public Sub ImportFromWebPostsPaymentsAndReportsTheLinesItCannotRead()
         OpenNewDatabase()
         AddParcel("001-0001", "R", "SMITH", "JOHN", 1000)
+        AddParcel("001-0002", "R", "JONES", "ANN", 500)
         Dim web As String = " " & "001-0001".PadRight(30) & "B-001-0001".PadRight(20) & "601".PadLeft(10) & "01202015" & "10000".PadLeft(10) & "0".PadLeft(10) &
             "".PadRight(10) & "WEB PAY SMITH".PadRight(60) & "WEB" & "2015" & "1".PadLeft(4) & "1" & "01152015"
 
         Using Answer("OK", "OK")
-            modImport.ImportWeb(New FileInfo(WriteLines(web, "TOO SHORT")))
+            ' The second line, paid by one method only, leaves the credit card field blank.
+            modImport.ImportWeb(New FileInfo(WriteLines(web, web.Replace("001-0001".PadRight(30), "001-0002".PadRight(30)).Replace("0".PadLeft(10), "".PadLeft(10)), "TOO SHORT")))
         End Using
 
         Assert.Equal(#1/20/2015#, Scalar("Select ReceiptDate From Payments Where ReceiptNumber = 601 And PaidBy = 'WEB PAY SMITH'"))
         Assert.Equal(900D, Scalar("Select BalanceDue From Parcels"))
+        Assert.Equal(400D, Scalar("Select BalanceDue From Parcels Where ParcelNumber = '001-0002'"))
     End Sub
 
     <Fact>
