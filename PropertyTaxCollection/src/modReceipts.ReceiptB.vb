@@ -137,6 +137,13 @@ Partial Module modReceipts
         End If
         ' The receipt always fits on one page, so the print job ends after this page.
         ev.HasMorePages = False
+        Municipality.Close()
+        PropertyInfo.Close()
+        pPayments.Close()
+        fnt.Dispose()
+        PP.Dispose()
+        SF.Dispose()
+        SF2.Dispose()
     End Sub
 
 End Module
