@@ -211,6 +211,11 @@ Partial Module modReceipts
         ' Everything is drawn on one page. Payment rows that run past the bottom of the page are
         ' not carried onto another page.
         ev.HasMorePages = False
+        rsPayments.Close()
+        Sx.Close()
+        rsMunicipality.Close()
+        SingleLine.Dispose()
+        Font.Dispose()
 
 
     End Sub
