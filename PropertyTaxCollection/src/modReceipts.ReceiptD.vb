@@ -201,6 +201,14 @@ Partial Module modReceipts
 			ev.Graphics.DrawString(ServerSettings.RealEstateReceiptMessage, MyFont, Brushes.Black, MyLeft, Top)
 		End If
 		
+		rsPayment.Close()
+		rsParcel.Close()
+		rsMun.Close()
+		MyFont.Dispose()
+		myPen.Dispose()
+		Right.Dispose()
+		port.Dispose()
+		
 		' Ends the print job after this single page.
 		ev.HasMorePages = False
 		
