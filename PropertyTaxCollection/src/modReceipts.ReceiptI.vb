@@ -228,6 +228,13 @@ Partial Module modReceipts
 		End If
         ' Printing always stops after this page, however many payments were drawn.
         ev.HasMorePages = False
+		rsPayments.Close()
+		rsMRRE.Close()
+		rsMR.Close()
+		Font.Dispose()
+		LPen.Dispose()
+		Format.Dispose()
+		left.Dispose()
 
 	End Sub
 End Module
