@@ -192,6 +192,14 @@ Partial Module modReceipts
         ' Always a single page. Payment rows past the bottom edge are drawn off the page, not
         ' carried to a following page.
         ev.HasMorePages = False
+
+        printfont.Dispose()
+        pen.Dispose()
+        fmt.Dispose()
+        fmtleft.Dispose()
+        rsMunicipality.Close()
+        rsReceipts.Close()
+        rsPayments.Close()
     End Sub
 
 End Module
