@@ -258,6 +258,14 @@ Partial Module modReceipts
             ev.Graphics.DrawString(ServerSettings.RealEstateReceiptMessage, headerFont, Brushes.Black, theIntColumnPosition, TheLastY)
         End If
 
+        rsInfo.Close()
+        rsPP.Close()
+        rsPayments.Close()
+        headerFont.Dispose()
+        ThePen.Dispose()
+        TheStrFormat.Dispose()
+        sf1.Dispose()
+
         'tell the PrintPageEvent if more lines are to be printed
         ev.HasMorePages = False
 
