@@ -66,6 +66,7 @@ Partial Module modReports
 			rst.Fields("TaxPaid").Value = rst.Fields("NetTax").Value - rst1.Fields("BalanceDue").Value
 			rst.Fields("BalanceDue").Value = rst1.Fields("BalanceDue").Value
 			rst.Update()
+			rst1.Close()
 		Next
 
 		rst.Close()
@@ -122,6 +123,7 @@ Partial Module modReports
             ' Formats the last line of the label as "City, State Zip".
             rst.Fields("CityStateZip").Value = rst1.Fields("City").Value & ", " & rst1.Fields("State").Value & " " & rst1.Fields("Zip").Value
             rst.Update()
+            rst1.Close()
         Next
 
         rst.Close()
@@ -153,7 +155,11 @@ Partial Module modReports
         frmPT.ShowDialog()
 
         ' Cancelling the dialog returns before the label table is touched.
-        If frmPT.DialogResult <> DialogResult.OK Then Exit Sub
+        If frmPT.DialogResult <> DialogResult.OK Then
+            frmPT.Dispose()
+            Exit Sub
+        End If
+        frmPT.Dispose()
 
         ' These are the "previous label" values. The first row is kept unless every one of its
         ' label fields is literally -1.
@@ -202,6 +208,7 @@ Partial Module modReports
         Loop
 
         rst.Close()
+        rst1.Close()
 
         strSQL = "Select * From MailingLabelsReport;"
         rst1 = cnn.Execute(strSQL)
@@ -230,7 +237,11 @@ Partial Module modReports
         frmZ.ShowDialog()
 
         ' Cancelling the dialog returns before the label table is touched.
-        If frmZ.DialogResult <> DialogResult.OK Then Exit Sub
+        If frmZ.DialogResult <> DialogResult.OK Then
+            frmZ.Dispose()
+            Exit Sub
+        End If
+        frmZ.Dispose()
 
         LastName = "-1"
         Address1 = "-1"
@@ -273,6 +284,7 @@ Partial Module modReports
         Loop
 
         rst.Close()
+        rst1.Close()
 
         strSQL = "Select * From MailingLabelsReport;"
         rst1 = cnn.Execute(strSQL)
@@ -339,6 +351,7 @@ Partial Module modReports
         Loop
 
         rst.Close()
+        rst1.Close()
 
         strSQL = "Select * From MailingLabelsReport;"
         rst1 = cnn.Execute(strSQL)
