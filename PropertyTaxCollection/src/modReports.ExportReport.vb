@@ -69,6 +69,7 @@ Partial Module modReports
         End Select
         RS = cnn.Execute(strSQL)
         RealEstate = CustumFunctions.NoNull(RS.Fields("RealEstate").Value, "N"c)
+        RS.Close()
         Select Case ExportType
             Case "ALL"
                 strSQL = "Select Sum(P.AmountPaid - P.RefundAmount - P.OtherAmount) as PersonalProperty From Payments P, Parcels Par Where P.ParcelNumber = Par.ParcelNumber and Par.PR = 'P' and P.PetType = 'N/A' ;"
@@ -79,6 +80,7 @@ Partial Module modReports
         End Select
         RS = cnn.Execute(strSQL)
         PersonalProperty = CustumFunctions.NoNull(RS.Fields("PersonalProperty").Value, "N"c)
+        RS.Close()
         Select Case ExportType
             Case "ALL"
                 ' This query reads Payments alone, unlike the two above. So it also counts
@@ -91,6 +93,7 @@ Partial Module modReports
         End Select
         RS = cnn.Execute(strSQL)
         Other = CustumFunctions.NoNull(RS.Fields("Other").Value, "N"c)
+        RS.Close()
         Dim PWMTax1 As Double = 0.0#
         Dim PWMTax2 As Double = 0.0#
         Dim SPTax1 As Double = 0.0#
@@ -199,6 +202,7 @@ Partial Module modReports
             End If
             TempRS.MoveNext()
         End While
+        TempRS.Close()
         Select Case ExportType
             Case "ALL"
                 strSQL = "Select Sum(P.AmountPaid - P.RefundAmount - P.OtherAmount) as TaxPaid, PWMTax1, PWMTax2, SpecialAssessmentTax1, SpecialAssessmentTax2, SpecialAssessmentTax3, SpecialAssessmentTax4, SpecialAssessmentTax5, SpecialAssessmentTax6, SpecialAssessmentTax7, SpecialAssessmentTax8, SpecialAssessmentTax9, SpecialAssessmentTax10 From Payments P, Parcels Par Where P.ParcelNumber = Par.ParcelNumber and Par.PR = 'P' and P.PetType = 'N/A' "
@@ -289,6 +293,7 @@ Partial Module modReports
             End If
             TempRS.MoveNext()
         End While
+        TempRS.Close()
 
         ' This must run after both loops. The allocated woodland and assessment parts are taken
         ' out of the base sums, so RealEstate and PersonalProperty keep only what the waterfall
@@ -314,6 +319,7 @@ Partial Module modReports
         End Select
         RS = cnn.Execute(strSQL)
         Extra3 = CustumFunctions.NoNull(RS.Fields("CashRefundAmount").Value, "N"c)
+        RS.Close()
         Select Case ExportType
             Case "ALL"
                 strSQL = "Select Sum(P.RefundAmount) as CheckRefundAmount From Payments P Where ucase(P.PetType) = 'N/A' and ucase(P.RefundType) = 'CHECK' ;"
@@ -324,6 +330,7 @@ Partial Module modReports
         End Select
         RS = cnn.Execute(strSQL)
         Extra4 = CustumFunctions.NoNull(RS.Fields("CheckRefundAmount").Value, "N"c)
+        RS.Close()
         Select Case ExportType
             Case "ALL"
                 ' Deposits are split by the CheckNumber text: 'CASH', 'CREDIT', and anything else
@@ -338,6 +345,7 @@ Partial Module modReports
         End Select
         RS = cnn.Execute(strSQL)
         CashTotal = CustumFunctions.NoNull(RS.Fields("CashTotal").Value, "N"c)
+        RS.Close()
         ' Only cash refunds come out of a deposit total. CheckTotal stays the gross amount of
         ' check payments, and check refunds are only reported.
         CashTotal = CashTotal - Extra3
@@ -351,6 +359,7 @@ Partial Module modReports
         End Select
         RS = cnn.Execute(strSQL)
         CheckTotal = CustumFunctions.NoNull(RS.Fields("CheckTotal").Value, "N"c)
+        RS.Close()
         Select Case ExportType
             Case "ALL"
                 strSQL = "Select Sum(P.AmountPaid) as CreditTotal From Payments P Where ucase(P.CheckNumber) = 'CREDIT' ;"
@@ -361,6 +370,7 @@ Partial Module modReports
         End Select
         RS = cnn.Execute(strSQL)
         CreditTotal = CustumFunctions.NoNull(RS.Fields("CreditTotal").Value, "N"c)
+        RS.Close()
         Select Case ExportType
             Case "ALL"
                 ' Lottery credit changes come from Parcels, which has no batch column to filter
@@ -370,6 +380,7 @@ Partial Module modReports
                 strSQL = "Select Sum(Par.LotteryCreditClaimed-Par.LotteryCreditClaimedOriginal) as LotteryCreditClaimed From Parcels Par Where Par.LotteryCreditClaimed > Par.LotteryCreditClaimedOriginal ;"
                 RS = cnn.Execute(strSQL)
                 Extra1 = CustumFunctions.NoNull(RS.Fields("LotteryCreditClaimed").Value, "N"c)
+                RS.Close()
             Case "RANGE"
                 Extra1 = -1
         End Select
@@ -378,6 +389,7 @@ Partial Module modReports
                 strSQL = "Select Sum(Par.LotteryCreditClaimedOriginal-Par.LotteryCreditClaimed) as LotteryCreditClaimed From Parcels Par Where Par.LotteryCreditClaimed < Par.LotteryCreditClaimedOriginal ;"
                 RS = cnn.Execute(strSQL)
                 Extra2 = CustumFunctions.NoNull(RS.Fields("LotteryCreditClaimed").Value, "N"c)
+                RS.Close()
             Case "RANGE"
                 Extra2 = -1
         End Select
@@ -433,5 +445,6 @@ Partial Module modReports
             ExportRPT = CreateReport("\ExportTotals.rpt")
         End If
         Call PrintReport(ExportRPT)
+        RS.Close()
     End Sub
 End Module
