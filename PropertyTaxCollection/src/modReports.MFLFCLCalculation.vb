@@ -20,6 +20,7 @@ Partial Module modReports
         Dim SpecialAss As Double = 0
         Dim SpecialBal As Double = 0
         frmC.Show()
+        Try
         frmC.ProgressBar1.Maximum = CustumFunctions.RecordCount(rs)
         While rs.EOF = False
             frmC.ProgressBar1.Value += 1
@@ -110,7 +111,10 @@ Partial Module modReports
             SpecialPaid = Math.Round(SpecialPaid, 2)
             rs.MoveNext()
         End While
-        frmC.Close()
+        Finally
+            frmC.Close()
+            frmC.Dispose()
+        End Try
     End Sub
 
     Public Function GetTaxAlreadyPaidOnThisParcel(ByVal ParcelNumber As String, ByVal Mode As String, ByVal BatchNumber As String, ByVal From As String, ByVal sTo As String, ByVal PorR As String) As Double
@@ -156,11 +160,15 @@ Partial Module modReports
         rs = cmd.Execute()
         ' Grouping by parcel gives at most one row, and a parcel with no matching payments gives
         ' none, so the result is 0.
-        If rs.EOF = False Then
-            Return rs.Fields("TaxPaid").Value
-        Else
-            Return 0
-        End If
+        Try
+            If rs.EOF = False Then
+                Return rs.Fields("TaxPaid").Value
+            Else
+                Return 0
+            End If
+        Finally
+            rs.Close()
+        End Try
     End Function
 
     Public Sub PrintPreview(ByVal Report As CrystalDecisions.CrystalReports.Engine.ReportDocument)
