@@ -136,12 +136,14 @@ Module modSpecialCodesReport
             ReceiptsRS.MoveNext()
         End While
         SpecialCodesReportRS.Close()
+        ReceiptsRS.Close()
 
 
         '** Now search the table for the records
         LocalRS = New ADODB.Recordset
         SQL = "Select * From SpecialCodesReport Where 1=2;"
         LocalRS = cnn.Execute(SQL)
+        LocalRS.Close()
 
         Progress.Close()
 
