@@ -152,15 +152,15 @@ Partial Public Class frmProcess
         'Load recordset data to the screen.
         With Me
             .lblParcel.Text = CStr(Parcel.Fields("ParcelNumber").Value)
-            .lblBill.Text = CStr(Parcel.Fields("BillNumber").Value)
-            .txtLastName.Text = CStr(Parcel.Fields("LastName").Value)
-            .txtFirstName.Text = CStr(Parcel.Fields("FirstName").Value)
-            .txtAddress1.Text = CStr(Parcel.Fields("Address1").Value)
-            .txtAddress2.Text = CStr(Parcel.Fields("Address2").Value)
+            .lblBill.Text = NoNull(Parcel.Fields("BillNumber").Value)
+            .txtLastName.Text = NoNull(Parcel.Fields("LastName").Value)
+            .txtFirstName.Text = NoNull(Parcel.Fields("FirstName").Value)
+            .txtAddress1.Text = NoNull(Parcel.Fields("Address1").Value)
+            .txtAddress2.Text = NoNull(Parcel.Fields("Address2").Value)
             .txtCity.Text = CStr(Parcel.Fields("City").Value)
             .txtState.Text = CStr(Parcel.Fields("State").Value)
             .txtZip.Text = CStr(Parcel.Fields("Zip").Value)
-            .txtPhysicalAddress.Text = CStr(Parcel.Fields("PhysicalAddress").Value)
+            .txtPhysicalAddress.Text = NoNull(Parcel.Fields("PhysicalAddress").Value)
 
             ' This returns the tax-only total, not the gross amount paid, so lblTotalPaid shows
             ' taxes paid.
@@ -212,7 +212,7 @@ Partial Public Class frmProcess
 
             ' The outer Trim drops the joining space when either name is blank, so "" and "Smith"
             ' give "Smith".
-            txtPaidBy.Text = Trim(Trim(CStr(Parcel.Fields("FirstName").Value)) & " " & Trim(CStr(Parcel.Fields("LastName").Value)))
+            txtPaidBy.Text = Trim(Trim(NoNull(Parcel.Fields("FirstName").Value)) & " " & Trim(NoNull(Parcel.Fields("LastName").Value)))
 
             If glViewParcelOnly = True Or glPreviousYearMode = True Then
                 btnPost.Enabled = False

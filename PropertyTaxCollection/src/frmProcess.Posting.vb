@@ -421,7 +421,7 @@ Partial Public Class frmProcess
         rsUpdate.Open(sql, cnn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
         Try
 
-        If Trim(CStr(rsUpdate.Fields("LastName").Value)) <> Trim(txtLastName.Text) Or Trim(CStr(rsUpdate.Fields("FirstName").Value)) <> Trim(txtFirstName.Text) Or Trim(CStr(rsUpdate.Fields("Address1").Value)) <> Trim(txtAddress1.Text) Or Trim(CStr(rsUpdate.Fields("Address2").Value)) <> Trim(txtAddress2.Text) Or Trim(CStr(rsUpdate.Fields("City").Value)) <> Trim(txtCity.Text) Or Trim(CStr(rsUpdate.Fields("State").Value)) <> Trim(txtState.Text) Or Trim(CStr(rsUpdate.Fields("Zip").Value)) <> Trim(txtZip.Text) Or Trim(CStr(rsUpdate.Fields("PhysicalAddress").Value)) <> Trim(txtPhysicalAddress.Text) Then
+        If Trim(NoNull(rsUpdate.Fields("LastName").Value)) <> Trim(txtLastName.Text) Or Trim(NoNull(rsUpdate.Fields("FirstName").Value)) <> Trim(txtFirstName.Text) Or Trim(NoNull(rsUpdate.Fields("Address1").Value)) <> Trim(txtAddress1.Text) Or Trim(NoNull(rsUpdate.Fields("Address2").Value)) <> Trim(txtAddress2.Text) Or Trim(CStr(rsUpdate.Fields("City").Value)) <> Trim(txtCity.Text) Or Trim(CStr(rsUpdate.Fields("State").Value)) <> Trim(txtState.Text) Or Trim(CStr(rsUpdate.Fields("Zip").Value)) <> Trim(txtZip.Text) Or Trim(NoNull(rsUpdate.Fields("PhysicalAddress").Value)) <> Trim(txtPhysicalAddress.Text) Then
 
             sql = "Select * From ChangedAddresses Where ParcelNumber = '" & Replace(gcParcelToProcess, "'", "''") & "';"
             rs.Open(sql, cnn, CursorTypeEnum.adOpenDynamic, LockTypeEnum.adLockOptimistic)
@@ -432,14 +432,14 @@ Partial Public Class frmProcess
             If rs.EOF Then
                 rs.AddNew()
                 rs.Fields("ParcelNumber").Value = gcParcelToProcess
-                rs.Fields("OldLastName").Value = Trim(CStr(rsUpdate.Fields("LastName").Value))
-                rs.Fields("OldFirstName").Value = Trim(CStr(rsUpdate.Fields("FirstName").Value))
-                rs.Fields("OldAddress1").Value = Trim(CStr(rsUpdate.Fields("Address1").Value))
-                rs.Fields("OldAddress2").Value = Trim(CStr(rsUpdate.Fields("Address2").Value))
+                rs.Fields("OldLastName").Value = Trim(NoNull(rsUpdate.Fields("LastName").Value))
+                rs.Fields("OldFirstName").Value = Trim(NoNull(rsUpdate.Fields("FirstName").Value))
+                rs.Fields("OldAddress1").Value = Trim(NoNull(rsUpdate.Fields("Address1").Value))
+                rs.Fields("OldAddress2").Value = Trim(NoNull(rsUpdate.Fields("Address2").Value))
                 rs.Fields("OldCity").Value = Trim(CStr(rsUpdate.Fields("City").Value))
                 rs.Fields("OldState").Value = Trim(CStr(rsUpdate.Fields("State").Value))
                 rs.Fields("OldZip").Value = Trim(CStr(rsUpdate.Fields("Zip").Value))
-                rs.Fields("OldPhysicalAddress").Value = Trim(CStr(rsUpdate.Fields("PhysicalAddress").Value))
+                rs.Fields("OldPhysicalAddress").Value = Trim(NoNull(rsUpdate.Fields("PhysicalAddress").Value))
             End If
 
             rs.Fields("NewLastName").Value = Trim(txtLastName.Text)
