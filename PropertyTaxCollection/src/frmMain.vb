@@ -386,9 +386,7 @@ Partial Public Class frmMain
         Finally
             cmdSearch.Enabled = True
             Cursor = Cursors.Default
-            If rs IsNot Nothing AndAlso rs.State <> ADODB.ObjectStateEnum.adStateClosed Then
-                rs.Close()
-            End If
+            If rs.State = ADODB.ObjectStateEnum.adStateOpen Then rs.Close()
             rs = Nothing
         End Try
 
@@ -426,14 +424,14 @@ Partial Public Class frmMain
                 oItem.SubItems.Add("Other")
             End If
 
-            oItem.SubItems.Add(Convert.ToString(rs.Fields("LastName").Value))
-            oItem.SubItems.Add(Convert.ToString(rs.Fields("FirstName").Value))
+            oItem.SubItems.Add(CustumFunctions.NoNull(rs.Fields("LastName").Value))
+            oItem.SubItems.Add(CustumFunctions.NoNull(rs.Fields("FirstName").Value))
             oItem.SubItems.Add(FormatCurrency(CustumFunctions.NoNull(rs.Fields("BalanceDue").Value, "N"c), 2))
-            oItem.SubItems.Add(Convert.ToString(rs.Fields("BillNumber").Value))
+            oItem.SubItems.Add(CustumFunctions.NoNull(rs.Fields("BillNumber").Value))
 
-            oItem.SubItems.Add(Convert.ToString(rs.Fields("Address1").Value))
-            oItem.SubItems.Add(Convert.ToString(rs.Fields("Address2").Value))
-            oItem.SubItems.Add(Convert.ToString(rs.Fields("PhysicalAddress").Value))
+            oItem.SubItems.Add(CustumFunctions.NoNull(rs.Fields("Address1").Value))
+            oItem.SubItems.Add(CustumFunctions.NoNull(rs.Fields("Address2").Value))
+            oItem.SubItems.Add(CustumFunctions.NoNull(rs.Fields("PhysicalAddress").Value))
 
             ' Alternate rows are shaded, starting with the first row.
             If bShade = False Then
