@@ -446,7 +446,8 @@ Partial Public Class frmMain
 
         'check for null string
 
-        If clsPassword = "8005550199" Or clsPassword = "18005550199" Or clsPassword = "800 555 0199" Or clsPassword = "1 800 555 0199" Or clsPassword = "800-555-0199" Or clsPassword = "1-800-555-0199" Then
+        ' The accepted ways of typing the password are a setting, so a site can set its own.
+        If My.Settings.EditParcelsPasswords.Contains(clsPassword) Then
             ' Only the first parcel in the selected list is opened for editing.
             If Me.lstSelectedItems.Items.Count > 0 Then
                 gcParcelToProcess = Me.lstSelectedItems.Items(0)

@@ -692,6 +692,26 @@ Public Class PostingTests
             End Sub)
 
         Assert.Equal({"750|900"}, Rows("BalanceDue, TaxAmount", "Parcels"))
+
+        ' A site that sets its own password no longer lets the built-in one in.
+        Dim passwords = PropertyTaxCollection.My.MySettings.Default.EditParcelsPasswords
+        Dim builtIn = passwords.Cast(Of String)().ToArray()
+        passwords.Clear()
+        passwords.Add("town hall")
+        Try
+            Run(Sub()
+                    Using main = MainWindow()
+                        SelectParcels(main, "100-01")
+                        Type("800-555-0199")
+                        Say("OK")
+                        main.mnuEditParcels.PerformClick()
+                    End Using
+                End Sub)
+        Finally
+            passwords.Clear()
+            passwords.AddRange(builtIn)
+        End Try
+        Assert.Contains("Invalid Password", Messages)
     End Sub
 
     <Fact>
