@@ -163,12 +163,12 @@ Partial Module modReports
 
         ' CASH or CREDIT or (blank) or (null)
 
-        StrSQL = "Select * From Payments Where BatchNumber = " & CInt(BatchNumber) & " and (CheckNumber = 'CASH' or CheckNumber = 'CREDIT' or CheckNumber = '' or CheckNumber = null) ;"
+        StrSQL = "Select * From Payments Where BatchNumber = " & CInt(BatchNumber) & " and (CheckNumber = 'CASH' or CheckNumber = 'CREDIT' or CheckNumber = '' or CheckNumber Is Null) ;"
         ' Cash, credit and blank payments are never merged; each becomes its own deposit line.
         rsPayments = cnn.Execute(StrSQL)
 
         Do While rsPayments.EOF = False
-            CreateDepositListRecord(rsDepositList, CStr(rsPayments.Fields("PaidBy").Value), CStr(rsPayments.Fields("CheckNumber").Value), CDbl(rsPayments.Fields("AmountPaid").Value), CInt(rsPayments.Fields("ReceiptNumber").Value), CDbl(rsPayments.Fields("RefundAmount").Value), CStr(rsPayments.Fields("RefundType").Value), CInt(BatchNumber))
+            CreateDepositListRecord(rsDepositList, CStr(rsPayments.Fields("PaidBy").Value), NoNull(rsPayments.Fields("CheckNumber").Value), CDbl(rsPayments.Fields("AmountPaid").Value), CInt(rsPayments.Fields("ReceiptNumber").Value), CDbl(rsPayments.Fields("RefundAmount").Value), CStr(rsPayments.Fields("RefundType").Value), CInt(BatchNumber))
             rsPayments.MoveNext()
         Loop
 

@@ -172,6 +172,11 @@ Public Class ReportTests
         AssertRendered("Deposit", shown)
         Assert.Equal({"Mary Jones|2002|100|5|2|0|", "John Smith|3003|100|7|2|20|CHECK"},
                      Rows("DepositList", "PaidBy, CheckNumber, AmountPaid, ReceiptNumber, BatchNumber, RefundAmount, RefundType", " Order By ReceiptNumber"))
+
+        ' A payment without a check number gets its own line, as a blank one does.
+        Execute("Update Payments Set CheckNumber = Null Where ReceiptNumber = 7")
+        Run(Sub() DepositReport("2"))
+        Assert.Equal({"Mary Jones|2002|100|5", "John Smith||100|7"}, Rows("DepositList", "PaidBy, CheckNumber, AmountPaid, ReceiptNumber", " Order By ReceiptNumber"))
     End Sub
 
     <Fact>
