@@ -123,13 +123,13 @@ GetUpdates:
     End Function
 
     ''' <summary>
-    ''' Compares free space with size minus 10000 bytes. For example, Size 1457664 gives a limit of
-    ''' 1447664, and any FreeSpace below that returns False.
+    ''' Compares the space used with size minus 10000 bytes. For example, Size 1457664 gives a limit
+    ''' of 1447664, and any use below that (more than 10000 bytes free) returns False.
     ''' </summary>
     Public Function DiskIsAlmostFull(ByRef disk As Management.ManagementObject) As Boolean
 GetUpdates:
         disk.Get()
-        If CInt(disk("FreeSpace").ToString) < CInt(disk("Size").ToString) - 10000 Then
+        If CInt(disk("Size").ToString) - CInt(disk("FreeSpace").ToString) < CInt(disk("Size").ToString) - 10000 Then
             Return False
         Else
 
