@@ -123,13 +123,12 @@ GetUpdates:
     End Function
 
     ''' <summary>
-    ''' Compares the space used with size minus 10000 bytes. For example, Size 1457664 gives a limit
-    ''' of 1447664, and any use below that (more than 10000 bytes free) returns False.
+    ''' Returns True when 10000 bytes or less are free, whatever the disk's size.
     ''' </summary>
     Public Function DiskIsAlmostFull(ByRef disk As Management.ManagementObject) As Boolean
 GetUpdates:
         disk.Get()
-        If CInt(disk("Size").ToString) - CInt(disk("FreeSpace").ToString) < CInt(disk("Size").ToString) - 10000 Then
+        If CInt(disk("FreeSpace").ToString) > 10000 Then
             Return False
         Else
 
